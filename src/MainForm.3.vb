@@ -599,7 +599,7 @@ Partial Public Class MainForm
         Dim device As BluetoothDeviceInfo = CType(result.AsyncState, BluetoothDeviceInfo)
 
         'Use event handler to handle callback from this namespace so as not to go into thread-unsafe operations
-        Me.Invoke(m_evBluetoothConnectedEventHandler, New Object() {result})
+        Me.Invoke(m_evBluetoothConnectedEventHandler, New Object() {result, EventArgs.Empty})
     End Sub
 
     Public Sub BluetoothConnectedEventHander(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -1008,7 +1008,7 @@ Public Class ReaderModule
         Select Case abyMsg(2)
             Case &HA ' Set Antenna          
                 Try
-                    m_frmHost.Invoke(s_evSetAntennaReply, New Object() {0})
+                    m_frmHost.Invoke(s_evSetAntennaReply, New Object() {0, EventArgs.Empty})
                 Catch ex As Exception
                 End Try
 
@@ -1031,7 +1031,7 @@ Public Class ReaderModule
                     If Not (m_frmHost Is Nothing) And Not (s_evReadTagIDReply Is Nothing) Then
                         If colTags.Count = 0 Then
                             Try
-                                m_frmHost.Invoke(s_evReadTagIDReply, New Object() {New String("0")})
+                                m_frmHost.Invoke(s_evReadTagIDReply, New Object() {New String("0"), EventArgs.Empty})
                             Catch ex As Exception
                             End Try
                         Else
@@ -1042,7 +1042,7 @@ Public Class ReaderModule
                                 Value.Second = 0
 
                                 Try
-                                    m_frmHost.Invoke(s_evReadTagIDReply, New Object() {Value})
+                                    m_frmHost.Invoke(s_evReadTagIDReply, New Object() {Value, EventArgs.Empty})
                                 Catch ex As Exception
                                 End Try
                             Next
@@ -1050,7 +1050,7 @@ Public Class ReaderModule
                     End If
                 Else
                     Try
-                        m_frmHost.Invoke(s_evReadTagIDReply, New Object() {New String("0")})
+                        m_frmHost.Invoke(s_evReadTagIDReply, New Object() {New String("0"), EventArgs.Empty})
                     Catch ex As Exception
 
                     End Try
@@ -1070,12 +1070,12 @@ Public Class ReaderModule
                     ReDim abyBlock(intLength - 1)
                     Array.Copy(abyMsg, 3, abyBlock, 0, intLength)
                     Try
-                        m_frmHost.Invoke(s_evReadWordBlockVersion1Reply, New Object() {abyBlock})
+                        m_frmHost.Invoke(s_evReadWordBlockVersion1Reply, New Object() {abyBlock, EventArgs.Empty})
                     Catch ex As Exception
                     End Try
                 Else
                     Try
-                        m_frmHost.Invoke(s_evReadWordBlockVersion1Reply, New Object() {New String("")})
+                        m_frmHost.Invoke(s_evReadWordBlockVersion1Reply, New Object() {New String(""), EventArgs.Empty})
                     Catch ex As Exception
                     End Try
                 End If
@@ -1083,20 +1083,20 @@ Public Class ReaderModule
             Case &HEB ' Write Word Block
                 fResult = abyMsg(0) = &HF0
                 Try
-                    m_frmHost.Invoke(s_evWriteWordBlockVersion1Reply, New Object() {fResult})
+                    m_frmHost.Invoke(s_evWriteWordBlockVersion1Reply, New Object() {fResult, EventArgs.Empty})
                 Catch ex As Exception
                 End Try
 
             Case &H6 ' Get Output Power
                 Try
-                    m_frmHost.Invoke(s_evGetOutputPowerReply, New Object() {CInt(abyMsg(4))})
+                    m_frmHost.Invoke(s_evGetOutputPowerReply, New Object() {CInt(abyMsg(4)), EventArgs.Empty})
                 Catch ex As Exception
                 End Try
 
             Case &H4 ' Set Output Power
                 fResult = abyMsg(0) = &HF0
                 Try
-                    m_frmHost.Invoke(s_evSetOutputPowerReply, New Object() {fResult})
+                    m_frmHost.Invoke(s_evSetOutputPowerReply, New Object() {fResult, EventArgs.Empty})
                 Catch ex As Exception
                 End Try
 
@@ -1145,7 +1145,7 @@ Public Class ReaderModule
         Select Case abyMsg(3)
             Case &H74 ' Set Antenna
                 Try
-                    m_frmHost.Invoke(s_evSetAntennaReply, New Object() {abyMsg(4)})
+                    m_frmHost.Invoke(s_evSetAntennaReply, New Object() {abyMsg(4), EventArgs.Empty})
                 Catch ex As Exception
                 End Try
 
@@ -1155,7 +1155,7 @@ Public Class ReaderModule
                 ElseIf abyMsg(1) = 10 Then
                     intTagCount = CInt((abyMsg(7) * 16777216) + (abyMsg(8) * 65536) + (abyMsg(9) * 256) + abyMsg(10))
                     Try
-                        m_frmHost.Invoke(s_evReadTagIDReply, New Object() {CStr(intTagCount)})
+                        m_frmHost.Invoke(s_evReadTagIDReply, New Object() {CStr(intTagCount), EventArgs.Empty})
                     Catch ex As Exception
                     End Try
                 Else
@@ -1164,7 +1164,7 @@ Public Class ReaderModule
                     pairValue.First = abyEPC
                     pairValue.Second = byRSSI
                     Try
-                        m_frmHost.Invoke(s_evReadTagIDReply, New Object() {pairValue})
+                        m_frmHost.Invoke(s_evReadTagIDReply, New Object() {pairValue, EventArgs.Empty})
                     Catch ex As Exception
                     End Try
                 End If
@@ -1176,12 +1176,12 @@ Public Class ReaderModule
                     pairValue.First = abyEPC
                     pairValue.Second = abyData
                     Try
-                        m_frmHost.Invoke(s_evReadDataVersion2Reply, New Object() {pairValue})
+                        m_frmHost.Invoke(s_evReadDataVersion2Reply, New Object() {pairValue, EventArgs.Empty})
                     Catch ex As Exception
                     End Try
                 Else
                     Try
-                        m_frmHost.Invoke(s_evReadDataVersion2Reply, New Object() {CStr(CInt(abyMsg(4)))})
+                        m_frmHost.Invoke(s_evReadDataVersion2Reply, New Object() {CStr(CInt(abyMsg(4))), EventArgs.Empty})
                     Catch ex As Exception
                     End Try
                 End If
@@ -1191,26 +1191,26 @@ Public Class ReaderModule
                 If fResult Then
                     intResult = CInt(abyMsg(4) * 256 + abyMsg(5))
                     Try
-                        m_frmHost.Invoke(s_evWriteDataVersion2Reply, New Object() {intResult})
+                        m_frmHost.Invoke(s_evWriteDataVersion2Reply, New Object() {intResult, EventArgs.Empty})
                     Catch ex As Exception
                     End Try
                 Else
                     Try
-                        m_frmHost.Invoke(s_evWriteDataVersion2Reply, New Object() {CStr(CInt(abyMsg(4)))})
+                        m_frmHost.Invoke(s_evWriteDataVersion2Reply, New Object() {CStr(CInt(abyMsg(4))), EventArgs.Empty})
                     Catch ex As Exception
                     End Try
                 End If
 
             Case &H77 ' Get Output Power
                 Try
-                    m_frmHost.Invoke(s_evGetOutputPowerReply, New Object() {CInt(abyMsg(4))})
+                    m_frmHost.Invoke(s_evGetOutputPowerReply, New Object() {CInt(abyMsg(4)), EventArgs.Empty})
                 Catch ex As Exception
                 End Try
 
             Case &H76 ' Set Output Power
                 fResult = (abyMsg(4) = &H10)
                 Try
-                    m_frmHost.Invoke(s_evSetOutputPowerReply, New Object() {fResult})
+                    m_frmHost.Invoke(s_evSetOutputPowerReply, New Object() {fResult, EventArgs.Empty})
                 Catch ex As Exception
                 End Try
 
@@ -1220,14 +1220,14 @@ Public Class ReaderModule
                 pairValue.First = abyMsg(4)
                 pairValue.Second = abyMsg(5)
                 Try
-                    m_frmHost.Invoke(s_evGetGPIOVersion2Reply, New Object() {pairValue})
+                    m_frmHost.Invoke(s_evGetGPIOVersion2Reply, New Object() {pairValue, EventArgs.Empty})
                 Catch ex As Exception
                 End Try
 
             Case &H61 ' Set GPIO P3:P2
                 fResult = (abyMsg(4) = &H10)
                 Try
-                    m_frmHost.Invoke(s_evSetGPIOVersion2Reply, New Object() {fResult})
+                    m_frmHost.Invoke(s_evSetGPIOVersion2Reply, New Object() {fResult, EventArgs.Empty})
                 Catch ex As Exception
                 End Try
 
@@ -1335,13 +1335,13 @@ Public Class ReaderModule
                     pairValue.First = abyEPC
                     pairValue.Second = byRSSI
                     Try
-                        m_frmHost.Invoke(s_evReadTagIDReply, New Object() {pairValue})
+                        m_frmHost.Invoke(s_evReadTagIDReply, New Object() {pairValue, EventArgs.Empty})
                     Catch ex As Exception
                     End Try
 
                 Case ERROR_VER3_INVENTORY_SUCCESS ' Inventory finished
                     Try
-                        m_frmHost.Invoke(s_evReadTagIDReply, New Object() {CStr(s_intInventoryTagCount)})
+                        m_frmHost.Invoke(s_evReadTagIDReply, New Object() {CStr(s_intInventoryTagCount), EventArgs.Empty})
                     Catch ex As Exception
                     End Try
 
@@ -1351,7 +1351,7 @@ Public Class ReaderModule
                     tripletError.Second = abyMsg(3)
                     tripletError.Third = GetVersion3ErrorMsg(abyMsg(3))
                     Try
-                        m_frmHost.Invoke(s_evVersion3GeneralError, New Object() {tripletError})
+                        m_frmHost.Invoke(s_evVersion3GeneralError, New Object() {tripletError, EventArgs.Empty})
                     Catch ex As Exception
                     End Try
             End Select
@@ -1360,7 +1360,7 @@ Public Class ReaderModule
                 Case &HC ' Set EAS                   
                     If byResultCode = 0 Then ' succeeded
                         Try
-                            m_frmHost.Invoke(s_evSetEASVersion3Reply, New Object() {""})
+                            m_frmHost.Invoke(s_evSetEASVersion3Reply, New Object() {"", EventArgs.Empty})
                         Catch ex As Exception
                         End Try
                     Else
@@ -1369,7 +1369,7 @@ Public Class ReaderModule
                         tripletError.Second = abyMsg(3)
                         tripletError.Third = GetVersion3ErrorMsg(abyMsg(3))
                         Try
-                            m_frmHost.Invoke(s_evVersion3GeneralError, New Object() {tripletError})
+                            m_frmHost.Invoke(s_evVersion3GeneralError, New Object() {tripletError, EventArgs.Empty})
                         Catch ex As Exception
                         End Try
                     End If
@@ -1378,13 +1378,13 @@ Public Class ReaderModule
                     Select Case byResultCode
                         Case 0
                             Try
-                                m_frmHost.Invoke(s_evGetEASVersion3Reply, New Object() {True})
+                                m_frmHost.Invoke(s_evGetEASVersion3Reply, New Object() {True, EventArgs.Empty})
                             Catch ex As Exception
                             End Try
 
                         Case ERROR_VER3_NO_TAG_DETECTED
                             Try
-                                m_frmHost.Invoke(s_evGetEASVersion3Reply, New Object() {False})
+                                m_frmHost.Invoke(s_evGetEASVersion3Reply, New Object() {False, EventArgs.Empty})
                             Catch ex As Exception
                             End Try
                         Case Else
@@ -1393,7 +1393,7 @@ Public Class ReaderModule
                             tripletError.Second = abyMsg(3)
                             tripletError.Third = GetVersion3ErrorMsg(abyMsg(3))
                             Try
-                                m_frmHost.Invoke(s_evVersion3GeneralError, New Object() {tripletError})
+                                m_frmHost.Invoke(s_evVersion3GeneralError, New Object() {tripletError, EventArgs.Empty})
                             Catch ex As Exception
                             End Try
                     End Select
@@ -1414,14 +1414,14 @@ Public Class ReaderModule
                     pairValue.First = abyMsg(10) ' Power
                     pairValue.Second = abyMsg(12) 'Antenna
                     Try
-                        m_frmHost.Invoke(s_evGetOutputPowerReply, New Object() {pairValue})
+                        m_frmHost.Invoke(s_evGetOutputPowerReply, New Object() {pairValue, EventArgs.Empty})
                     Catch ex As Exception
                     End Try
 
                 Case &H2F ' Set Output Power
                     If byResultCode = 0 Then
                         Try
-                            m_frmHost.Invoke(s_evSetOutputPowerReply, New Object() {True})
+                            m_frmHost.Invoke(s_evSetOutputPowerReply, New Object() {True, EventArgs.Empty})
                         Catch ex As Exception
                         End Try
                     Else
@@ -1430,7 +1430,7 @@ Public Class ReaderModule
                         tripletError.Second = abyMsg(3)
                         tripletError.Third = GetVersion3ErrorMsg(abyMsg(3))
                         Try
-                            m_frmHost.Invoke(s_evVersion3GeneralError, New Object() {tripletError})
+                            m_frmHost.Invoke(s_evVersion3GeneralError, New Object() {tripletError, EventArgs.Empty})
                         Catch ex As Exception
                         End Try
                     End If
@@ -1439,7 +1439,7 @@ Public Class ReaderModule
                 Case &H3F ' Set Antenna Multiplex
                     If byResultCode = 0 Then ' succeeded
                         Try
-                            m_frmHost.Invoke(s_evSetAntennaMultiplexVersion3Reply, New Object() {True})
+                            m_frmHost.Invoke(s_evSetAntennaMultiplexVersion3Reply, New Object() {True, EventArgs.Empty})
                         Catch ex As Exception
                         End Try
                     Else
@@ -1448,7 +1448,7 @@ Public Class ReaderModule
                         tripletError.Second = abyMsg(3)
                         tripletError.Third = GetVersion3ErrorMsg(abyMsg(3))
                         Try
-                            m_frmHost.Invoke(s_evVersion3GeneralError, New Object() {tripletError})
+                            m_frmHost.Invoke(s_evVersion3GeneralError, New Object() {tripletError, EventArgs.Empty})
                         Catch ex As Exception
                         End Try
                     End If
@@ -1456,7 +1456,7 @@ Public Class ReaderModule
                 Case &H4 ' Write EPC
                     If byResultCode = 0 Then ' succeeded
                         Try
-                            m_frmHost.Invoke(s_evWriteEPCVersion3Reply, New Object() {""})
+                            m_frmHost.Invoke(s_evWriteEPCVersion3Reply, New Object() {"", EventArgs.Empty})
                         Catch ex As Exception
                         End Try
                     Else
@@ -1465,7 +1465,7 @@ Public Class ReaderModule
                         tripletError.Second = abyMsg(3)
                         tripletError.Third = GetVersion3ErrorMsg(abyMsg(3))
                         Try
-                            m_frmHost.Invoke(s_evVersion3GeneralError, New Object() {tripletError})
+                            m_frmHost.Invoke(s_evVersion3GeneralError, New Object() {tripletError, EventArgs.Empty})
                         Catch ex As Exception
                         End Try
                     End If
@@ -1477,7 +1477,7 @@ Public Class ReaderModule
                         s_byPCandEPCandData = New Byte(s_intDataLen - 1) {}
                         Array.Copy(abyMsg, 4, s_byPCandEPCandData, 0, s_intDataLen)
                         Try
-                            m_frmHost.Invoke(s_evReadDataVersion3Reply, New Object() {s_byPCandEPCandData})
+                            m_frmHost.Invoke(s_evReadDataVersion3Reply, New Object() {s_byPCandEPCandData, EventArgs.Empty})
                         Catch ex As Exception
                         End Try
                     Else
@@ -1486,7 +1486,7 @@ Public Class ReaderModule
                         tripletError.Second = abyMsg(3)
                         tripletError.Third = GetVersion3ErrorMsg(abyMsg(3))
                         Try
-                            m_frmHost.Invoke(s_evVersion3GeneralError, New Object() {tripletError})
+                            m_frmHost.Invoke(s_evVersion3GeneralError, New Object() {tripletError, EventArgs.Empty})
                         Catch ex As Exception
                         End Try
                     End If
@@ -1494,7 +1494,7 @@ Public Class ReaderModule
                 Case &H3 ' Write Data
                     If byResultCode = 0 Then ' succeeded
                         Try
-                            m_frmHost.Invoke(s_evWriteDataVersion3Reply, New Object() {""})
+                            m_frmHost.Invoke(s_evWriteDataVersion3Reply, New Object() {"", EventArgs.Empty})
                         Catch ex As Exception
                         End Try
                     Else
@@ -1503,7 +1503,7 @@ Public Class ReaderModule
                         tripletError.Second = abyMsg(3)
                         tripletError.Third = GetVersion3ErrorMsg(abyMsg(3))
                         Try
-                            m_frmHost.Invoke(s_evVersion3GeneralError, New Object() {tripletError})
+                            m_frmHost.Invoke(s_evVersion3GeneralError, New Object() {tripletError, EventArgs.Empty})
                         Catch ex As Exception
                         End Try
                     End If
