@@ -1060,6 +1060,7 @@ Public Class ReaderModule
             Case &HE7 ' Write EPC
                 fResult = abyMsg(0) = &HF0
                 Try
+                    m_frmHost.Invoke(s_evWriteEPCVersion1Reply, New Object() {fResult, EventArgs.Empty})
                 Catch ex As Exception
 
                 End Try
