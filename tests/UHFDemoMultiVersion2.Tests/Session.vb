@@ -55,7 +55,7 @@ Public NotInheritable Class Session
     End Function
 
     Public Function WaitForBox(ByVal strBox As String, Optional ByVal intMilliseconds As Integer = 5000) As Boolean
-        Return WaitFor(Function() Boxes.Contains(strBox), intMilliseconds)
+        Return WaitFor(Function() Boxes.Exists(Function(b) b.StartsWith(strBox)), intMilliseconds)
     End Function
 
     ''' <summary>
@@ -77,6 +77,10 @@ Public NotInheritable Class Session
         listener.Start()
         Dim intPort As Integer = CType(listener.LocalEndpoint, IPEndPoint).Port
         listener.Stop()
+        Return StartReaderOn(intPort, astrEPCs)
+    End Function
+
+    Public Function StartReaderOn(ByVal intPort As Integer, ByVal ParamArray astrEPCs() As String) As Integer
         Dim strExe As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ReaderStandIn.exe")
         Dim info As New ProcessStartInfo("mono", """" & strExe & """ " & intPort & " " & String.Join(" ", astrEPCs))
         info.UseShellExecute = False
@@ -138,7 +142,7 @@ Public NotInheritable Class Session
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Form.Close()
+        If Not Form.IsDisposed Then Form.Close()
         Application.DoEvents()
         Form.Dispose()
         m_timer.Dispose()
