@@ -248,8 +248,6 @@ Public Module Reader
                 Return One(FrameVersion3(byAddress, byCmd, V3_SUCCESS, {}))
 
             Case &H1C ' Fast antenna switching: four antennas with their stay, interval, repeat
-                Console.WriteLine("v3 fast switch: antennas {0} {1} {2} {3}, stays {4} {5} {6} {7}, interval {8}, repeat {9}", _
-                    f(3), f(5), f(7), f(9), f(4), f(6), f(8), f(10), f(11), f(12))
                 Return One(FrameVersion3(byAddress, byCmd, V3_SUCCESS, {}))
         End Select
         Return Refuse(3, f)

@@ -108,10 +108,11 @@ Public NotInheritable Class Session
     End Sub
 
     ''' <summary>
-    ''' Chooses the version and connects by TCP/IP to 127.0.0.1 on a custom port: version 1 over
-    ''' UDP, versions 2 and 3 over TCP.
+    ''' Starts a stand-in with these tags, chooses the version and connects by TCP/IP to
+    ''' 127.0.0.1 on a custom port: version 1 over UDP, versions 2 and 3 over TCP.
     ''' </summary>
-    Public Sub ConnectIP(ByVal intVersion As Integer, ByVal intPort As Integer)
+    Public Sub Connect(ByVal intVersion As Integer, ByVal ParamArray astrEPCs() As String)
+        Dim intPort As Integer = StartReader(astrEPCs)
         ChooseVersion(intVersion)
         Form.txtReaderIP.Text = "127.0.0.1"
         Form.radioPortCustom.Checked = True
@@ -119,15 +120,6 @@ Public NotInheritable Class Session
         Click(Form.cmdIPToggleConnect)
         Assert.Equal("Disconnect from Reader", Form.cmdIPToggleConnect.Text)
     End Sub
-
-    ''' <summary>
-    ''' Starts a stand-in with these tags and connects to it with this version.
-    ''' </summary>
-    Public Function Connect(ByVal intVersion As Integer, ByVal ParamArray astrEPCs() As String) As Integer
-        Dim intPort As Integer = StartReader(astrEPCs)
-        ConnectIP(intVersion, intPort)
-        Return intPort
-    End Function
 
     ''' <summary>
     ''' Read Once, then waits until the table has this many rows.
