@@ -452,7 +452,7 @@ Public Class ReaderModule
                     aby(i + intOffset) = abyPassword(i)
                 Next
                 intOffset += abyPassword.Length
-                aby(intOffset) = CalculateChecksum(aby, 0, intOffset - 1)
+                aby(intOffset) = CalculateChecksum(aby, 0, intOffset)
 
         End Select
 

@@ -26,6 +26,11 @@ Public Class Version1Tests
             ui.Form.udVersion1ReadLength.Value = 6
             Session.Click(ui.Form.cmdVersion1ReadWordBlock)
             Assert.True(ui.WaitFor(Function() ui.Form.txtVersion1ReadResult.Text = "e20000000000000000000001"))
+
+            ' The checksum covers the whole password, its last byte too.
+            ui.Form.txtVersion1ReadResult.Text = ""
+            ReaderModule.ReadWordBlockVersion1(ui.Form.HexStringToByteArray("E20000000000000000000001"), {0, 0, 0, 1}, 1, 2, 6)
+            Assert.True(ui.WaitFor(Function() ui.Form.txtVersion1ReadResult.Text = "e20000000000000000000001"))
         End Using
     End Sub
 
