@@ -24,6 +24,7 @@ Public Class DeviceDetectionForm
         Me.Cursor = Cursors.WaitCursor
         Dim devicesArr() As BluetoothDeviceInfo
         devicesArr = btc.DiscoverDevices()
+        btc.Close()
         For i As Integer = devicesArr.GetLowerBound(0) To devicesArr.GetUpperBound(0)
             Debug.Print(devicesArr(i).DeviceName & vbTab & devicesArr(i).DeviceAddress.ToString)
             ' The item text lands in the one-pixel dummy column, which keeps it hidden.
@@ -64,7 +65,16 @@ Public Class DeviceDetectionForm
     ''' </summary>
     Private Sub tmrInit_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrInit.Tick
         tmrInit.Enabled = False
-        DetectDevices()
+        Try
+            DetectDevices()
+        Catch ex As Exception
+            'If error then Bluetooth is not on or the scan failed: say so and give the buttons back
+            MsgBox("WARNING: Bluetooth is not enabled on this device. Please enable Bluetooth for this application to function.", MsgBoxStyle.Critical, "Error")
+            lblMsg.Text = "No device detected."
+            Me.Cursor = Cursors.Default
+            cmdQuit.Enabled = True
+            cmdRefresh.Enabled = True
+        End Try
     End Sub
 
     Private Sub cmdQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdQuit.Click
