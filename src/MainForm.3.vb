@@ -473,6 +473,7 @@ Partial Public Class MainForm
             ' Constructing a BluetoothClient throws when no usable radio is present. Reading
             ' Connected just touches the instance.
             connected = bluetoothRadio.Connected
+            bluetoothRadio.Close()
         Catch ex As Exception
             'If error then Bluetooth is not on or device does not support Bluetooth
             MsgBox("WARNING: Bluetooth is not enabled on this device. Please enable Bluetooth for this application to function.", MsgBoxStyle.Critical, "Error")
@@ -604,8 +605,9 @@ Partial Public Class MainForm
 
     Public Sub BluetoothConnectedEventHander(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' On a failed connect nothing happens here. The timeout timer stays enabled and its Tick
-        ' closes the client and reports the error.
-        If m_clientConnect.Connected Then
+        ' closes the client and reports the error; a callback that comes after the Tick finds no
+        ' client.
+        If m_clientConnect IsNot Nothing AndAlso m_clientConnect.Connected Then
             cmdBluetoothToggleConnect.Text = "Disconnect from Reader"
             cmdDetectBluetoothDevices.Enabled = True
 
