@@ -326,9 +326,10 @@ Partial Public Class MainForm
       Try
         If ptrData >= bytes.Length Then ptrData = 0
         bytesRead = m_streamReader.Read(bytes, ptrData, Math.Min(1024, bytes.Length - ptrData))
+        If bytesRead = 0 Then Exit Sub 'the reader closed the connection, end this thread
         ptrData += bytesRead
       Catch ex As Exception
-        If m_fEndLoop Then Exit Sub 'stream closed, end this thread
+        Exit Sub 'stream closed, end this thread
       End Try
       'process the incoming bytes
       ptrData = ReaderModule.ProcessIncoming(bytes, ptrData, bytesRead)
@@ -370,6 +371,7 @@ Partial Public Class MainForm
       Try
         If ptrData >= bytes.Length Then ptrData = 0
         bytesRead = m_streamBluetooth.Read(bytes, ptrData, Math.Min(256, bytes.Length - ptrData))
+        If bytesRead = 0 Then Exit Sub 'the reader closed the connection, end this thread
         ' The flag is cleared here, so the reset to offset 0 happens only on the first read after
         ' a connect.
         If m_fBluetoothJustConnected Then
@@ -378,7 +380,7 @@ Partial Public Class MainForm
         End If
         ptrData += bytesRead
       Catch ex As Exception
-        If m_fEndLoop2 Then Exit Sub 'stream closed, end this thread
+        Exit Sub 'stream closed, end this thread
       End Try
       'process the incoming bytes
       ptrData = ReaderModule.ProcessIncoming(bytes, ptrData, bytesRead)
