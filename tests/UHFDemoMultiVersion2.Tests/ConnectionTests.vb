@@ -1,6 +1,7 @@
 Imports System.IO.Ports
 Imports System.Reflection
 Imports System.Threading
+Imports System.Threading.Tasks
 
 ''' <summary>
 ''' J3 to J7 and J25: connecting by COM port, TCP/IP and Bluetooth, switching tabs, closing.
@@ -94,6 +95,40 @@ Public Class ConnectionTests
     End Sub
 
     <Fact>
+    Public Sub DetectDevicesWhenTheRadioGoesOffGivesMessageAndButtonsBack()
+        Environment.SetEnvironmentVariable(DEVICES, "UHF Reader=00126F2A3B4C@127.0.0.1:9")
+        Dim dlg As DeviceDetectionForm = Nothing
+        Try
+            Using ui As New Session()
+                Dim timer As New System.Windows.Forms.Timer With {.Interval = 100}
+                AddHandler timer.Tick,
+                    Sub()
+                        dlg = Application.OpenForms.OfType(Of DeviceDetectionForm)().FirstOrDefault()
+                        If dlg Is Nothing Then Exit Sub
+                        If Environment.GetEnvironmentVariable(DEVICES) IsNot Nothing Then
+                            If dlg.lvDevices.Items.Count = 0 Then Exit Sub
+                            Environment.SetEnvironmentVariable(DEVICES, Nothing)
+                            Session.Click(dlg.cmdRefresh)
+                        ElseIf ui.Boxes.Count > 0 AndAlso dlg.cmdQuit.Enabled Then
+                            timer.Stop()
+                            Session.Click(dlg.cmdQuit)
+                        End If
+                    End Sub
+                timer.Start()
+                Session.Click(ui.Form.cmdDetectBluetoothDevices)
+                timer.Dispose()
+
+                Assert.Equal({"Error: WARNING: Bluetooth is not enabled on this device. Please enable Bluetooth for this application to function."}, ui.Boxes)
+                Assert.Equal("No device detected.", dlg.lblMsg.Text)
+                Assert.True(dlg.cmdRefresh.Enabled)
+                Assert.Equal(Cursors.Default, dlg.Cursor)
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable(DEVICES, Nothing)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub BluetoothConnectsReadsTagsAndDisconnects()
         Using ui As New Session()
             Dim intPort As Integer = ui.StartReader("3000AABB")
@@ -133,6 +168,9 @@ Public Class ConnectionTests
                 Assert.True(ui.WaitForBox("Error: Unable to connect to RFID reader.", 10000))
                 Assert.True(ui.Form.cmdBluetoothToggleConnect.Enabled)
                 Assert.True(ui.Form.groupReaderVersion.Enabled)
+                ' The radio's callback of the failed connect, coming after the time-out.
+                ui.Form.BluetoothDeviceConnectCallback(Task.CompletedTask)
+                Assert.StartsWith("Connect Bl", ui.Form.cmdBluetoothToggleConnect.Text)
             Finally
                 Environment.SetEnvironmentVariable(DEVICES, Nothing)
             End Try
