@@ -18,7 +18,7 @@ Partial Public Class MainForm
       Exit Sub
     End If
 
-    If GetReaderVersion() = 3 Then
+    If GetReaderVersion() = READER_VERSION_3 Then
       MsgBox("This function doesn't apply to Version 3 readers. " & _
              "Please use the Antenna Multiplexing feature.", MsgBoxStyle.Critical, "Error")
       Exit Sub
@@ -73,7 +73,7 @@ Partial Public Class MainForm
       cmdReadTagID.Enabled = False
       ' With the timer, each tick sends a read. Without it, each reply sends the next read.
       If m_fUseContinuousTimer = True Then
-        If GetReaderVersion() = 3 Then
+        If GetReaderVersion() = READER_VERSION_3 Then
           tmrContinuous.Interval = 700
         Else
           tmrContinuous.Interval = 60
@@ -396,9 +396,9 @@ Partial Public Class MainForm
     Dim b As Byte
     b = s
     Select Case m_intReaderVersion
-      Case 1
+      Case READER_VERSION_1
         MsgBox("Antenna Successfully Set!", MsgBoxStyle.Information, "Set Antenna")
-      Case 2
+      Case READER_VERSION_2
         If b = &H10 Then
           MsgBox("Antenna Successfully Set!", MsgBoxStyle.Information, "Set Antenna")
         Else
@@ -419,13 +419,13 @@ Partial Public Class MainForm
 
 
     Select Case m_intReaderVersion
-      Case 1
+      Case READER_VERSION_1
         'no tag detected, nothing to do
         If TypeOf s Is String Then
           lstTagID.Items.Add("(no tags detected)")
           Exit Sub
         End If
-      Case 2 'no tag detected, nothing more to do
+      Case READER_VERSION_2 'no tag detected, nothing more to do
         If TypeOf (s) Is String Then
           ' In continuous mode, an empty round shows nothing. For versions 2 and 3 the next read
           ' is sent only from this branch.
@@ -438,7 +438,7 @@ Partial Public Class MainForm
           End If
           Exit Sub
         End If
-      Case 3 'no tag detected, nothing more to do
+      Case READER_VERSION_3 'no tag detected, nothing more to do
         If TypeOf (s) Is String Then
           If cmdToggleReadTagID.Tag Is Nothing AndAlso CInt(s) = 0 Then
             lstTagID.Items.Add("(no tags detected)")
@@ -508,12 +508,12 @@ Partial Public Class MainForm
       ' Only version 1 restarts reading after a tag reply. Other versions restart on their
       ' end-of-round reply.
       Select Case m_intReaderVersion
-        Case 1
+        Case READER_VERSION_1
           If Not (cmdToggleReadTagID.Tag Is Nothing) Then
             'start the cycle again
             If Not m_fUseContinuousTimer Then ReaderModule.ReadTagID()
           End If
-        Case 2
+        Case READER_VERSION_2
       End Select
     End If
   End Sub
@@ -624,7 +624,7 @@ Partial Public Class MainForm
     ' Version 3 replies with a Pair of power and an antenna bitmask, where bit n-1 stands for
     ' antenna n. For example, &H05 checks antennas 1 and 3.
     intReaderVersion = GetReaderVersion()
-    If intReaderVersion = 3 Then
+    If intReaderVersion = READER_VERSION_3 Then
       Dim pr As Pair
       pr = CType(s, Pair)
       txtOutputPower.Text = CStr(pr.First)

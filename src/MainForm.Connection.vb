@@ -68,11 +68,11 @@ Partial Public Class MainForm
         ' Connection type codes are the ones saved on connect: 1 for COM, 2 for IP, 3 for
         ' Bluetooth. Missing or unknown values fall back to the COM tab.
         Select Case strRegConnectionType
-            Case CStr(1)
+            Case CStr(CONNECTIVITY_COM_PORT)
                 tabConnect.SelectedTab = tabCOMPort
-            Case CStr(2)
+            Case CStr(CONNECTIVITY_IP)
                 tabConnect.SelectedTab = tabIP
-            Case CStr(3)
+            Case CStr(CONNECTIVITY_BLUETOOTH)
                 tabConnect.SelectedTab = tabBluetooth
             Case Else
                 tabConnect.SelectedTab = tabCOMPort
@@ -80,9 +80,9 @@ Partial Public Class MainForm
 
         'Set the various combo boxes and textboxes to the default settings (if the setting exists)
         Select Case strRegReaderVersion
-            Case CStr(1) : radioReaderVersion1.Checked = True
-            Case CStr(2) : radioReaderVersion2.Checked = True
-            Case CStr(3) : radioReaderVersion3.Checked = True
+            Case CStr(READER_VERSION_1) : radioReaderVersion1.Checked = True
+            Case CStr(READER_VERSION_2) : radioReaderVersion2.Checked = True
+            Case CStr(READER_VERSION_3) : radioReaderVersion3.Checked = True
         End Select
 
         If strRegComPort <> "" Then cmbCOMPort.Text = strRegComPort
@@ -92,7 +92,7 @@ Partial Public Class MainForm
         ' box.
         If strRegPortNumber <> "" Then
             Select Case strRegReaderVersion
-                Case CStr(1)
+                Case CStr(READER_VERSION_1)
                     If CInt(strRegPortNumber) = 1969 Then
                         radioPortDefaultVersion1.Checked = True
                         txtCustomPort.Text = ""
@@ -100,7 +100,7 @@ Partial Public Class MainForm
                         radioPortCustom.Checked = True
                         txtCustomPort.Text = strRegPortNumber
                     End If
-                Case CStr(2)
+                Case CStr(READER_VERSION_2)
                     If CInt(strRegPortNumber) = 4001 Then
                         radioPortDefaultVersion2.Checked = True
                         txtCustomPort.Text = ""
@@ -108,7 +108,7 @@ Partial Public Class MainForm
                         radioPortCustom.Checked = True
                         txtCustomPort.Text = strRegPortNumber
                     End If
-                Case CStr(3)
+                Case CStr(READER_VERSION_3)
                     ' Version 3 has the same default port as version 1, so it reuses
                     ' radioPortDefaultVersion1.
                     If CInt(strRegPortNumber) = 1969 Then
@@ -232,11 +232,11 @@ Partial Public Class MainForm
 
     Public Function GetReaderVersion() As Integer
         If radioReaderVersion1.Checked Then
-            Return 1
+            Return READER_VERSION_1
         ElseIf radioReaderVersion2.Checked Then
-            Return 2
+            Return READER_VERSION_2
         ElseIf radioReaderVersion3.Checked Then
-            Return 3
+            Return READER_VERSION_3
         Else
             ' Nothing converts to 0 for an Integer, so with no version radio checked this returns
             ' 0. Callers save that as "0", which MainForm_Load matches to no radio.
@@ -304,10 +304,10 @@ Partial Public Class MainForm
                     ' Settings are saved only after Open succeeds, so a failed attempt keeps the
                     ' previous values.
                     SaveSetting(REG_APP, REG_SECTION, REG_KEY_READER_VERSION, CStr(GetReaderVersion()))
-                    SaveSetting(REG_APP, REG_SECTION, REG_KEY_CONNECTION_TYPE, CStr(1))
+                    SaveSetting(REG_APP, REG_SECTION, REG_KEY_CONNECTION_TYPE, CStr(CONNECTIVITY_COM_PORT))
 
                     'Set the connectivity type in the module
-                    m_intConnectivityType = 1
+                    m_intConnectivityType = CONNECTIVITY_COM_PORT
                     'Indicate the reader is connected
                     m_fReaderConnected = True
 
@@ -413,10 +413,10 @@ Partial Public Class MainForm
             SaveSetting(REG_APP, REG_SECTION, REG_KEY_READER_IP, txtReaderIP.Text)
             SaveSetting(REG_APP, REG_SECTION, REG_KEY_PORT_NUMBER, CStr(intPort))
             SaveSetting(REG_APP, REG_SECTION, REG_KEY_READER_VERSION, CStr(GetReaderVersion()))
-            SaveSetting(REG_APP, REG_SECTION, REG_KEY_CONNECTION_TYPE, CStr(2))
+            SaveSetting(REG_APP, REG_SECTION, REG_KEY_CONNECTION_TYPE, CStr(CONNECTIVITY_IP))
 
             'Indicate the type of connectivity used
-            m_intConnectivityType = 2
+            m_intConnectivityType = CONNECTIVITY_IP
             'Indicate the reader is connected
             m_fReaderConnected = True
 
@@ -520,7 +520,7 @@ Partial Public Class MainForm
             SaveSetting(REG_APP, REG_SECTION, REG_KEY_READER_VERSION, CStr(GetReaderVersion()))
             ' These settings are saved before the connection is confirmed, so a failed attempt
             ' still records Bluetooth as the last connection type.
-            SaveSetting(REG_APP, REG_SECTION, REG_KEY_CONNECTION_TYPE, CStr(3))
+            SaveSetting(REG_APP, REG_SECTION, REG_KEY_CONNECTION_TYPE, CStr(CONNECTIVITY_BLUETOOTH))
 
             lstTagID.Items.Clear()
 
@@ -612,7 +612,7 @@ Partial Public Class MainForm
             cmdDetectBluetoothDevices.Enabled = True
 
             'Indicate the type of connectivity used
-            m_intConnectivityType = 3
+            m_intConnectivityType = CONNECTIVITY_BLUETOOTH
             'Indicate the reader is connected
             m_fReaderConnected = True
 
@@ -648,7 +648,7 @@ Partial Public Class MainForm
         'Disconnect the reader if the connection is changed
         If m_fReaderConnected Then
             Select Case m_intConnectivityType
-                Case 1
+                Case CONNECTIVITY_COM_PORT
                     ' The connected flag is cleared here only if the port was open, but it is
                     ' cleared unconditionally after the Select.
                     If commReader.IsOpen Then
@@ -658,7 +658,7 @@ Partial Public Class MainForm
                         m_fReaderConnected = False
                     End If
 
-                Case 2
+                Case CONNECTIVITY_IP
                     m_fEndLoop = True
                     If m_sockTCP IsNot Nothing Then
                         Try
@@ -679,7 +679,7 @@ Partial Public Class MainForm
                     End If
 
                     cmdIPToggleConnect.Text = "Connect to Reader"
-                Case 3
+                Case CONNECTIVITY_BLUETOOTH
                     'Disconnect from device
                     m_fEndLoop2 = True
                     Try

@@ -85,13 +85,13 @@ Public Class ReaderModule
 
     Public Shared Sub SetConnectivityCOMPort(ByVal intReaderVersion As Integer, ByVal commReader As SerialPort)
         s_intReaderVersion = intReaderVersion
-        s_intConnectionType = 1
+        s_intConnectionType = CONNECTIVITY_COM_PORT
         s_commReader = commReader
     End Sub
 
     Public Shared Sub SetConnectivityTCP(ByVal intReaderVersion As Integer, ByVal stream As NetworkStream)
         s_intReaderVersion = intReaderVersion
-        s_intConnectionType = 2
+        s_intConnectionType = CONNECTIVITY_IP
         s_streamReader = stream
         s_sockReader = Nothing
         s_endPoint = Nothing
@@ -99,7 +99,7 @@ Public Class ReaderModule
 
     Public Shared Sub SetConnectivityUDP(ByVal intReaderVersion As Integer, ByVal sock As UdpClient, ByVal endPoint As IPEndPoint)
         s_intReaderVersion = intReaderVersion
-        s_intConnectionType = 2
+        s_intConnectionType = CONNECTIVITY_IP
         s_streamReader = Nothing
         s_sockReader = sock
         s_endPoint = endPoint
@@ -107,7 +107,7 @@ Public Class ReaderModule
 
     Public Shared Sub SetConnectivityBluetooth(ByVal intReaderVersion As Integer, ByVal stream As NetworkStream)
         s_intReaderVersion = intReaderVersion
-        s_intConnectionType = 3
+        s_intConnectionType = CONNECTIVITY_BLUETOOTH
         s_streamBluetooth = stream
     End Sub
 
@@ -292,10 +292,10 @@ Public Class ReaderModule
     ' This methods abstracts out the underlying method for communicating (COM, TCP, UDP, Bluetooth)
     Private Shared Sub SendMsgToReader(ByVal aby() As Byte)
         Select Case s_intConnectionType
-            Case 1 ' COM port
+            Case CONNECTIVITY_COM_PORT
                 s_commReader.Write(aby, 0, aby.Length)
 
-            Case 2 ' TCP / IP or UDP
+            Case CONNECTIVITY_IP ' TCP / IP or UDP
                 If Not (s_streamReader Is Nothing) Then
                     s_streamReader.Write(aby, 0, aby.Length)
                 End If
@@ -304,7 +304,7 @@ Public Class ReaderModule
                     s_sockReader.Send(aby, aby.Length, s_endPoint)
                 End If
                 
-            Case 3 ' Bluetooth
+            Case CONNECTIVITY_BLUETOOTH
                 s_streamBluetooth.Write(aby, 0, aby.Length)
         End Select
     End Sub
@@ -318,7 +318,7 @@ Public Class ReaderModule
         Dim aby() As Byte
 
         Select Case s_intReaderVersion
-            Case 1 ' Version 1
+            Case READER_VERSION_1
                 Dim byPort As Byte
                 byPort = CByte(Math.Pow(2, intAntennaIndex - 1))
                 ReDim aby(4)
@@ -328,7 +328,7 @@ Public Class ReaderModule
                 aby(3) = byPort
                 aby(aby.Length - 1) = CalculateChecksum(aby, 0, aby.Length - 1)
 
-            Case 2 ' Version 2
+            Case READER_VERSION_2
                 Dim byAnt As Byte
                 byAnt = CByte(intAntennaIndex - 1)
                 ReDim aby(5)
@@ -349,7 +349,7 @@ Public Class ReaderModule
         Dim aby() As Byte
 
         Select Case s_intReaderVersion
-            Case 1 ' Version 1
+            Case READER_VERSION_1
                 ReDim aby(7)
                 aby(0) = &H40
                 aby(1) = CByte(aby.Length - 2)
@@ -360,7 +360,7 @@ Public Class ReaderModule
                 aby(6) = &H0
                 aby(aby.Length - 1) = CalculateChecksum(aby, 0, aby.Length - 1)
 
-            Case 2 ' Version 2
+            Case READER_VERSION_2
                 ReDim aby(5)
                 aby(0) = &HA0
                 aby(1) = CByte(aby.Length - 2)
@@ -369,7 +369,7 @@ Public Class ReaderModule
                 aby(4) = &H1
                 aby(aby.Length - 1) = CalculateChecksum(aby, 0, aby.Length - 1)
 
-            Case 3 ' Version 3: First byte is length (1 byte), second byte is address (1 byte), third is command (1 byte)
+            Case READER_VERSION_3 ' Version 3: First byte is length (1 byte), second byte is address (1 byte), third is command (1 byte)
                 ' followed by 2 bytes CRC
 
                 ReDim aby(6) ' Command length
@@ -396,7 +396,7 @@ Public Class ReaderModule
         Dim i As Integer
 
         Select Case s_intReaderVersion
-            Case 1 ' Version 1
+            Case READER_VERSION_1
                 ReDim aby(5 + abyEPCToWrite.Length + abyPassword.Length - 1)
                 aby(0) = &H40
                 aby(1) = CByte(3 + abyEPCToWrite.Length + abyPassword.Length)
@@ -429,7 +429,7 @@ Public Class ReaderModule
         Dim i As Integer
 
         Select Case s_intReaderVersion
-            Case 1 ' Version 1
+            Case READER_VERSION_1
                 byLength = CByte(2 + abyEPC.Length + 3 + 1 + abyPassword.Length)
                 ReDim aby(4 + abyEPC.Length + 3 + 1 + abyPassword.Length + 1 - 1 - 1)
                 aby(0) = &H40
@@ -468,7 +468,7 @@ Public Class ReaderModule
         Dim i As Integer
 
         Select Case s_intReaderVersion
-            Case 1 ' Version 1
+            Case READER_VERSION_1
                 byLength = CByte(2 + abyEPC.Length + 3 + abyData.Length + abyPassword.Length + 1)
                 ReDim aby(4 + abyEPC.Length + 3 + abyData.Length + abyPassword.Length + 1 - 1 - 1 + 1)
                 aby(0) = &H40
@@ -508,7 +508,7 @@ Public Class ReaderModule
         Dim aby() As Byte
 
         Select Case s_intReaderVersion
-            Case 2 ' Version 2
+            Case READER_VERSION_2
                 ReDim aby(7)
                 aby(0) = &HA0
                 aby(1) = CByte(aby.Length - 2)
@@ -532,7 +532,7 @@ Public Class ReaderModule
         Dim i As Integer
 
         Select Case s_intReaderVersion
-            Case 2 ' Version 2
+            Case READER_VERSION_2
                 intMessageLength = 4 + abyPassword.Length + 3 + abyData.Length + 1
                 ReDim aby(intMessageLength - 1)
                 aby(0) = &HA0
@@ -569,14 +569,14 @@ Public Class ReaderModule
         Dim aby() As Byte
 
         Select Case s_intReaderVersion
-            Case 1 ' Version 1
+            Case READER_VERSION_1
                 ReDim aby(3)
                 aby(0) = &H40
                 aby(1) = CByte(aby.Length - 2)
                 aby(2) = &H6
                 aby(3) = CalculateChecksum(aby, 0, aby.Length - 1)
 
-            Case 2 ' Version 2
+            Case READER_VERSION_2
                 ReDim aby(4)
                 aby(0) = &HA0
                 aby(1) = CByte(aby.Length - 2)
@@ -584,7 +584,7 @@ Public Class ReaderModule
                 aby(3) = &H77
                 aby(4) = CalculateChecksum(aby, 0, aby.Length - 1)
 
-            Case 3 ' Version 3
+            Case READER_VERSION_3
                 aby = CreateVersion3GetReaderInfo()
         End Select
 
@@ -597,7 +597,7 @@ Public Class ReaderModule
         Dim aby() As Byte
 
         Select Case s_intReaderVersion
-            Case 1 ' Version 1
+            Case READER_VERSION_1
                 ReDim aby(4)
                 aby(0) = &H40
                 aby(1) = CByte(aby.Length - 2)
@@ -605,7 +605,7 @@ Public Class ReaderModule
                 aby(3) = CByte(byPower)
                 aby(4) = CalculateChecksum(aby, 0, aby.Length - 1)
 
-            Case 2 ' Version 2
+            Case READER_VERSION_2
                 ReDim aby(5)
                 aby(0) = &HA0
                 aby(1) = CByte(aby.Length - 2)
@@ -614,7 +614,7 @@ Public Class ReaderModule
                 aby(4) = CByte(byPower)
                 aby(5) = CalculateChecksum(aby, 0, aby.Length - 1)
                 
-            Case 3 ' Version 3
+            Case READER_VERSION_3
                 ReDim aby(5)
                 aby(0) = CByte(aby.Length - 1)
                 aby(1) = &HFF
@@ -954,13 +954,13 @@ Public Class ReaderModule
     ' ProcessIncoming
     Public Shared Function ProcessIncoming(ByVal abyBuffer() As Byte, ByRef intOffset As Integer, ByVal intLength As Integer) As Integer
         Select Case s_intReaderVersion
-            Case 1 ' Version 1
+            Case READER_VERSION_1
                 ProcessIncomingVersion1(abyBuffer, intOffset)
 
-            Case 2 ' Version 2
+            Case READER_VERSION_2
                 ProcessIncomingVersion2(abyBuffer, intOffset)
 
-            Case 3 ' Version 3
+            Case READER_VERSION_3
                 ProcessIncomingVersion3(abyBuffer, intOffset)
         End Select
 
@@ -1359,7 +1359,7 @@ Public Class ReaderModule
         Else
             Select Case byParamSize
                 Case &HC ' Set EAS                   
-                    If byResultCode = 0 Then ' succeeded
+                    If byResultCode = ERROR_VER3_OPERATION_SUCCESS Then
                         Try
                             m_frmHost.Invoke(s_evSetEASVersion3Reply, New Object() {"", EventArgs.Empty})
                         Catch ex As Exception
@@ -1377,7 +1377,7 @@ Public Class ReaderModule
 
                 Case &HD ' Get EAS
                     Select Case byResultCode
-                        Case 0
+                        Case ERROR_VER3_OPERATION_SUCCESS
                             Try
                                 m_frmHost.Invoke(s_evGetEASVersion3Reply, New Object() {True, EventArgs.Empty})
                             Catch ex As Exception
@@ -1420,7 +1420,7 @@ Public Class ReaderModule
                     End Try
 
                 Case &H2F ' Set Output Power
-                    If byResultCode = 0 Then
+                    If byResultCode = ERROR_VER3_OPERATION_SUCCESS Then
                         Try
                             m_frmHost.Invoke(s_evSetOutputPowerReply, New Object() {True, EventArgs.Empty})
                         Catch ex As Exception
@@ -1438,7 +1438,7 @@ Public Class ReaderModule
 
 
                 Case &H3F ' Set Antenna Multiplex
-                    If byResultCode = 0 Then ' succeeded
+                    If byResultCode = ERROR_VER3_OPERATION_SUCCESS Then
                         Try
                             m_frmHost.Invoke(s_evSetAntennaMultiplexVersion3Reply, New Object() {True, EventArgs.Empty})
                         Catch ex As Exception
@@ -1455,7 +1455,7 @@ Public Class ReaderModule
                     End If
 
                 Case &H4 ' Write EPC
-                    If byResultCode = 0 Then ' succeeded
+                    If byResultCode = ERROR_VER3_OPERATION_SUCCESS Then
                         Try
                             m_frmHost.Invoke(s_evWriteEPCVersion3Reply, New Object() {"", EventArgs.Empty})
                         Catch ex As Exception
@@ -1472,7 +1472,7 @@ Public Class ReaderModule
                     End If
 
                 Case &H2 ' Read Data
-                    If byResultCode = 0 Then ' succeeded
+                    If byResultCode = ERROR_VER3_OPERATION_SUCCESS Then
                         s_intDataLen = CInt(abyMsg(0)) - 5 ' First byte -5 = length 
                         If s_intDataLen < 0 Then Exit Sub
                         s_byPCandEPCandData = New Byte(s_intDataLen - 1) {}
@@ -1493,7 +1493,7 @@ Public Class ReaderModule
                     End If
 
                 Case &H3 ' Write Data
-                    If byResultCode = 0 Then ' succeeded
+                    If byResultCode = ERROR_VER3_OPERATION_SUCCESS Then
                         Try
                             m_frmHost.Invoke(s_evWriteDataVersion3Reply, New Object() {"", EventArgs.Empty})
                         Catch ex As Exception
