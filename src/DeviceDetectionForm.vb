@@ -35,18 +35,18 @@ Public Class DeviceDetectionForm
             Item.SubItems.Add(devicesArr(i).DeviceAddress.ToString)
             Item.Tag = devicesArr(i)
         Next
-        Dim Item1 As ListViewItem = lvDevices.Items.Add("Mobile", "", "")
+        Dim FixedItem As ListViewItem = lvDevices.Items.Add("Mobile", "", "")
         ' The fixed entry always takes the next number after the scanned devices, e.g. 4 when
         ' three were found.
-        Item1.SubItems.Add(CStr(devicesArr.Count + 1))
-        Item1.SubItems.Add("SA00124")
-        Item1.SubItems.Add("ac:23:3f:45:c1:bf")
+        FixedItem.SubItems.Add(CStr(devicesArr.Count + 1))
+        FixedItem.SubItems.Add("SA00124")
+        FixedItem.SubItems.Add("ac:23:3f:45:c1:bf")
         ' Bytes are the displayed address in reverse order, so this array and the text on the line
         ' above must be changed together.
         Dim bytes() As Byte = {&HBF, &HC1, &H45, &H3F, &H23, &HAC}
         Dim bDevice As BluetoothDeviceInfo = New BluetoothDeviceInfo(New InTheHand.Net.BluetoothAddress(bytes))
         bDevice.DeviceName = "SA00124"
-        Item1.Tag = bDevice
+        FixedItem.Tag = bDevice
         ' The fixed entry is listed even when the scan finds nothing.
         If devicesArr.Count = 0 Then
             lblMsg.Text = "No device detected."
@@ -83,17 +83,17 @@ Public Class DeviceDetectionForm
     End Sub
 
     Private Sub lvDevices_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvDevices.DoubleClick
-        Dim select_bluetoothDevice As BluetoothDeviceInfo
+        Dim deviceSelected As BluetoothDeviceInfo
         If lvDevices.SelectedItems.Count = 0 Then
             Exit Sub
         End If
         Dim Item As ListViewItem = lvDevices.SelectedItems(0)
-        select_bluetoothDevice = CType(Item.Tag, BluetoothDeviceInfo)
+        deviceSelected = CType(Item.Tag, BluetoothDeviceInfo)
         Dim iResult As Integer
-        iResult = MsgBox("Select [" & select_bluetoothDevice.DeviceName & "] at address [" & select_bluetoothDevice.DeviceAddress.ToString & "] ? ", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Select Device")
+        iResult = MsgBox("Select [" & deviceSelected.DeviceName & "] at address [" & deviceSelected.DeviceAddress.ToString & "] ? ", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Select Device")
         If iResult = vbYes Then
             ' On OK the caller reads the chosen device from this form's Tag.
-            Me.Tag = select_bluetoothDevice
+            Me.Tag = deviceSelected
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         End If

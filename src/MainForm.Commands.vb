@@ -95,7 +95,7 @@ Partial Public Class MainForm
           ByVal sender As System.Object, _
           ByVal e As System.EventArgs) Handles cmdVersion1WriteEPC.Click
 
-    Dim ByteEAS As Byte()
+    Dim BytePassword As Byte()
     Dim ByteEPC As Byte()
 
     If m_fReaderConnected = False Then
@@ -110,17 +110,17 @@ Partial Public Class MainForm
       Exit Sub
     End If
 
-    ByteEAS = HexStringToWordAlignByteArray(txtVersion3SetEASPassword.Text.Trim())
+    BytePassword = HexStringToWordAlignByteArray(txtVersion3SetEASPassword.Text.Trim())
     ByteEPC = HexStringToWordAlignByteArray(txtVersion1WriteEPCData.Text.Trim())
 
-    ReaderModule.WriteEPCVersion1(ByteEAS, ByteEPC)
+    ReaderModule.WriteEPCVersion1(BytePassword, ByteEPC)
   End Sub
 
   Private Sub cmdReadWordBlock_Click( _
           ByVal sender As System.Object, _
           ByVal e As System.EventArgs) Handles cmdVersion1ReadWordBlock.Click
 
-    Dim ByteEAS As Byte()
+    Dim BytePassword As Byte()
     Dim ByteEPC As Byte()
 
     If m_fReaderConnected = False Then
@@ -135,18 +135,18 @@ Partial Public Class MainForm
     End If
 
     ' Reads and block writes send an all-zero 4-byte password.
-    ByteEAS = New Byte() {0, 0, 0, 0}
+    BytePassword = New Byte() {0, 0, 0, 0}
     ByteEPC = HexStringToWordAlignByteArray(txtVersion1SelectedTag.Text.Trim())
 
     ' The memory selection is 1-based. With nothing selected, SelectedIndex is -1 and 0 is sent.
-    ReaderModule.ReadWordBlockVersion1(ByteEPC, ByteEAS, cmbVersion1ReadMemory.SelectedIndex + 1, udVersion1ReadPosition.Value, udVersion1ReadLength.Value)
+    ReaderModule.ReadWordBlockVersion1(ByteEPC, BytePassword, cmbVersion1ReadMemory.SelectedIndex + 1, udVersion1ReadPosition.Value, udVersion1ReadLength.Value)
   End Sub
 
   Private Sub cmdVersion1WriteWordBlock_Click( _
           ByVal sender As System.Object, _
           ByVal e As System.EventArgs) Handles cmdVersion1WriteWordBlock.Click
 
-    Dim ByteEAS As Byte()
+    Dim BytePassword As Byte()
     Dim ByteEPC As Byte()
     Dim ByteData As Byte()
 
@@ -166,11 +166,11 @@ Partial Public Class MainForm
       Exit Sub
     End If
 
-    ByteEAS = New Byte() {0, 0, 0, 0}
+    BytePassword = New Byte() {0, 0, 0, 0}
     ByteEPC = HexStringToWordAlignByteArray(txtVersion1SelectedTag.Text.Trim())
     ByteData = HexStringToWordAlignByteArray(txtVersion1WriteData.Text.Trim())
 
-    ReaderModule.WriteWordBlockVersion1(ByteEPC, ByteEAS, cmbVersion1WriteMemory.SelectedIndex + 1, udVersion1WritePosition.Value, ByteData)
+    ReaderModule.WriteWordBlockVersion1(ByteEPC, BytePassword, cmbVersion1WriteMemory.SelectedIndex + 1, udVersion1WritePosition.Value, ByteData)
   End Sub
 
   Private Sub cmdVersion2ReadData_Click( _
@@ -189,29 +189,29 @@ Partial Public Class MainForm
   Private Sub cmdVersion2WriteData_Click( _
           ByVal sender As System.Object, _
           ByVal e As System.EventArgs) Handles cmdVersion2WriteData.Click
-    Dim ByteEPC As Byte()
+    Dim BytePassword As Byte()
     Dim ByteData As Byte()
 
     If m_fReaderConnected = False Then
       MsgBox("Please connect to the reader first.", MsgBoxStyle.Critical, "Error")
       Exit Sub
     End If
-    ByteEPC = New Byte() {0, 0, 0, 0}
+    BytePassword = New Byte() {0, 0, 0, 0}
     ' This write shares its reply handler with the EPC write. Clearing the flag sends the result
     ' to the data count label.
     m_fUseVersion2WriteDataforEPC = False
     lblVersion2WriteDataCount.Text = ""
     ByteData = HexStringToWordAlignByteArray(txtVersion2WriteData.Text.Trim())
-    ReaderModule.WriteDataVersion2(ByteEPC, cmbVersion2WriteMemory.SelectedIndex + 1, udVersion2WritePosition.Value, ByteData)
+    ReaderModule.WriteDataVersion2(BytePassword, cmbVersion2WriteMemory.SelectedIndex + 1, udVersion2WritePosition.Value, ByteData)
   End Sub
 
   Private Sub cmdVersion2WriteEPC_Click( _
           ByVal sender As System.Object, _
           ByVal e As System.EventArgs) Handles cmdVersion2WriteEPC.Click
 
-    Dim ByteEPC As Byte()
+    Dim BytePassword As Byte()
     Dim ByteData As Byte()
-    Dim ByteData2 As Byte()
+    Dim ByteHeaderAndData As Byte()
     Dim ByteHeader As Byte()
     Dim intNoWord As Integer
 
@@ -226,7 +226,7 @@ Partial Public Class MainForm
       Exit Sub
     End If
 
-    ByteEPC = New Byte() {0, 0, 0, 0}
+    BytePassword = New Byte() {0, 0, 0, 0}
     ByteData = HexStringToWordAlignByteArray(txtVersion2WriteEPCData.Text.Trim())
     ByteHeader = New Byte(0 To 1) {}
     ' "/" gives a Double, and assigning it to Integer rounds. An odd byte count therefore rounds
@@ -237,17 +237,17 @@ Partial Public Class MainForm
     ' (64 bytes) on, the value passes 255 and the Byte assignment throws an overflow error.
     ByteHeader(0) = (intNoWord << 3) + (0 << 0)
     ByteHeader(1) = 0
-    ByteData2 = New Byte((ByteData.Length + 2) - 1) {}
-    ByteData2(0) = ByteHeader(0)
-    ByteData2(1) = ByteHeader(1)
-    System.Array.Copy(ByteData, 0, ByteData2, 2, ByteData.Length)
+    ByteHeaderAndData = New Byte((ByteData.Length + 2) - 1) {}
+    ByteHeaderAndData(0) = ByteHeader(0)
+    ByteHeaderAndData(1) = ByteHeader(1)
+    System.Array.Copy(ByteData, 0, ByteHeaderAndData, 2, ByteData.Length)
     ' WriteDataVersion2Reply reads this flag to choose the label it updates, so it must be set
     ' before the write is sent.
     m_fUseVersion2WriteDataforEPC = True
     lblVersion2WriteEPCCount.Text = ""
     ' The two header bytes and then the new ID are written as one block, starting at word 1 of
     ' memory selection 1.
-    ReaderModule.WriteDataVersion2(ByteEPC, 1, 1, ByteData2)
+    ReaderModule.WriteDataVersion2(BytePassword, 1, 1, ByteHeaderAndData)
   End Sub
 
   Private Sub cmdGetOutputPower_Click( _
@@ -341,16 +341,16 @@ Partial Public Class MainForm
     Static bytes(102400) As Byte
     Static ptrData As Integer = 0
     Static bytesRead As Integer
-    Static return_bytes As Byte()
+    Static abyReceived As Byte()
     Do While Not m_fEndLoop
       Try
-        return_bytes = m_sockUDP.Receive(m_endPointRemote)
+        abyReceived = m_sockUDP.Receive(m_endPointRemote)
         ' A datagram that does not fit in the space left restarts the buffer at 0 and drops any
         ' partial data held there.
-        If ptrData < 0 OrElse return_bytes.Length > bytes.Length - ptrData Then ptrData = 0
+        If ptrData < 0 OrElse abyReceived.Length > bytes.Length - ptrData Then ptrData = 0
         ' A datagram longer than the whole buffer is cut to the buffer length.
-        Dim intCopyLength As Integer = Math.Min(return_bytes.Length, bytes.Length)
-        Array.Copy(return_bytes, 0, bytes, ptrData, intCopyLength)
+        Dim intCopyLength As Integer = Math.Min(abyReceived.Length, bytes.Length)
+        Array.Copy(abyReceived, 0, bytes, ptrData, intCopyLength)
         ptrData += intCopyLength
       Catch ex As Exception
         If m_fEndLoop Then Exit Sub 'stream closed, end this thread
@@ -363,11 +363,11 @@ Partial Public Class MainForm
   'handle bluetooth-specific reading issue
   Private Sub BluetoothIncomingThread()
     ' This buffer is a plain local, so every Bluetooth connection thread starts empty. It stops on
-    ' its own flag, m_fEndLoop2.
+    ' its own flag, m_fEndBluetoothLoop.
     Dim bytes(10240) As Byte
     Dim ptrData As Integer = 0
     Dim bytesRead As Integer = 0
-    Do While Not m_fEndLoop2
+    Do While Not m_fEndBluetoothLoop
       Try
         If ptrData >= bytes.Length Then ptrData = 0
         bytesRead = m_streamBluetooth.Read(bytes, ptrData, Math.Min(256, bytes.Length - ptrData))
@@ -693,11 +693,11 @@ Partial Public Class MainForm
     Dim stringReturn As String
 
     sb = New System.Text.StringBuilder
-    Dim gb As Byte
+    Dim byValue As Byte
     Dim intCounter As Integer
     For intCounter = 0 To aby.Length - 1
-      gb = aby(intCounter)
-      sb.Append(gb.ToString("x2"))
+      byValue = aby(intCounter)
+      sb.Append(byValue.ToString("x2"))
     Next
     stringReturn = sb.ToString
     Return stringReturn
@@ -708,22 +708,22 @@ Partial Public Class MainForm
     Dim stringReturn As String
 
     sb = New System.Text.StringBuilder
-    Dim gisa As Integer
+    Dim intFirst As Integer
     If aby.Length = 0 Then
       Return ""
     End If
 
-    gisa = 0
+    intFirst = 0
     ' Leading zero bytes are skipped. An all-zero ID returns "".
-    While gisa < aby.Length AndAlso aby(gisa) = 0
-      gisa += 1
+    While intFirst < aby.Length AndAlso aby(intFirst) = 0
+      intFirst += 1
     End While
 
-    If gisa = aby.Length Then
+    If intFirst = aby.Length Then
       Return ""
     End If
 
-    For intCounter As Integer = gisa To aby.Length - 1
+    For intCounter As Integer = intFirst To aby.Length - 1
       ' Bytes outside printable 32 to 126 become NUL characters rather than being dropped, so
       ' character positions match the bytes. For example, {0, &H41, 1, &H42} gives "A", NUL, "B".
       If aby(intCounter) >= 32 And aby(intCounter) < 127 Then

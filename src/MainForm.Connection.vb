@@ -216,10 +216,10 @@ Partial Public Class MainForm
             m_threadSocket = Nothing
         End If
 
-        ' Bluetooth cleanup is independent of the IP flag. m_fEndLoop2 is set before Close so the
-        ' receive thread sees the stop request.
+        ' Bluetooth cleanup is independent of the IP flag. m_fEndBluetoothLoop is set before Close so
+        ' the receive thread sees the stop request.
         If m_clientConnect IsNot Nothing Then
-            m_fEndLoop2 = True
+            m_fEndBluetoothLoop = True
             Try
                 m_threadIncomingBluetooth = Nothing
                 m_clientConnect.Close()
@@ -555,12 +555,12 @@ Partial Public Class MainForm
             m_fBluetoothJustConnected = False
         Else
             'Disconnect from device
-            m_fEndLoop2 = True
+            m_fEndBluetoothLoop = True
 
             If Not m_clientConnect Is Nothing Then
                 Try
                     ' The thread reference is dropped before Close. The receive thread is told to
-                    ' stop through m_fEndLoop2.
+                    ' stop through m_fEndBluetoothLoop.
                     m_threadIncomingBluetooth = Nothing
                     m_clientConnect.Close()
                 Catch ex As Exception
@@ -629,9 +629,9 @@ Partial Public Class MainForm
             ' connected.
             tmrBluetoothConnectTimeout.Enabled = False
             m_fBluetoothJustConnected = True
-            ' Disconnect paths set m_fEndLoop2 to True, so it must be reset before the receive
-            ' thread starts.
-            m_fEndLoop2 = False
+            ' Disconnect paths set m_fEndBluetoothLoop to True, so it must be reset before the
+            ' receive thread starts.
+            m_fEndBluetoothLoop = False
 
             lstTagID.Items.Add("Connected to Reader!")
 
@@ -681,7 +681,7 @@ Partial Public Class MainForm
                     cmdIPToggleConnect.Text = "Connect to Reader"
                 Case CONNECTIVITY_BLUETOOTH
                     'Disconnect from device
-                    m_fEndLoop2 = True
+                    m_fEndBluetoothLoop = True
                     Try
                         m_threadIncomingBluetooth = Nothing
                         m_clientConnect.Close()

@@ -85,8 +85,8 @@ Partial Class MainForm
         Me.txtVersion1SelectedTag = New System.Windows.Forms.TextBox
         Me.tabVersion2 = New System.Windows.Forms.TabPage
         Me.GroupBox2 = New System.Windows.Forms.GroupBox
-        Me.cmdVersion2SetGPIO3Low = New System.Windows.Forms.Button
-        Me.cmdVersion2SetGPIO3High = New System.Windows.Forms.Button
+        Me.cmdVersion2SetGPIO4Low = New System.Windows.Forms.Button
+        Me.cmdVersion2SetGPIO4High = New System.Windows.Forms.Button
         Me.txtVersion2GPIO2 = New System.Windows.Forms.TextBox
         Me.txtVersion2GPIO1 = New System.Windows.Forms.TextBox
         Me.Label31 = New System.Windows.Forms.Label
@@ -981,8 +981,8 @@ Partial Class MainForm
         '
         'GroupBox2
         '
-        Me.GroupBox2.Controls.Add(Me.cmdVersion2SetGPIO3Low)
-        Me.GroupBox2.Controls.Add(Me.cmdVersion2SetGPIO3High)
+        Me.GroupBox2.Controls.Add(Me.cmdVersion2SetGPIO4Low)
+        Me.GroupBox2.Controls.Add(Me.cmdVersion2SetGPIO4High)
         Me.GroupBox2.Controls.Add(Me.txtVersion2GPIO2)
         Me.GroupBox2.Controls.Add(Me.txtVersion2GPIO1)
         Me.GroupBox2.Controls.Add(Me.Label31)
@@ -995,23 +995,23 @@ Partial Class MainForm
         Me.GroupBox2.TabStop = False
         Me.GroupBox2.Text = "Relay"
         '
-        'cmdVersion2SetGPIO3Low
+        'cmdVersion2SetGPIO4Low
         '
-        Me.cmdVersion2SetGPIO3Low.Location = New System.Drawing.Point(12, 194)
-        Me.cmdVersion2SetGPIO3Low.Name = "cmdVersion2SetGPIO3Low"
-        Me.cmdVersion2SetGPIO3Low.Size = New System.Drawing.Size(116, 32)
-        Me.cmdVersion2SetGPIO3Low.TabIndex = 22
-        Me.cmdVersion2SetGPIO3Low.Text = "Set GPIO 4:  Low"
-        Me.cmdVersion2SetGPIO3Low.UseVisualStyleBackColor = True
+        Me.cmdVersion2SetGPIO4Low.Location = New System.Drawing.Point(12, 194)
+        Me.cmdVersion2SetGPIO4Low.Name = "cmdVersion2SetGPIO4Low"
+        Me.cmdVersion2SetGPIO4Low.Size = New System.Drawing.Size(116, 32)
+        Me.cmdVersion2SetGPIO4Low.TabIndex = 22
+        Me.cmdVersion2SetGPIO4Low.Text = "Set GPIO 4:  Low"
+        Me.cmdVersion2SetGPIO4Low.UseVisualStyleBackColor = True
         '
-        'cmdVersion2SetGPIO3High
+        'cmdVersion2SetGPIO4High
         '
-        Me.cmdVersion2SetGPIO3High.Location = New System.Drawing.Point(12, 157)
-        Me.cmdVersion2SetGPIO3High.Name = "cmdVersion2SetGPIO3High"
-        Me.cmdVersion2SetGPIO3High.Size = New System.Drawing.Size(116, 31)
-        Me.cmdVersion2SetGPIO3High.TabIndex = 21
-        Me.cmdVersion2SetGPIO3High.Text = "Set GPIO 4:  HIgh"
-        Me.cmdVersion2SetGPIO3High.UseVisualStyleBackColor = True
+        Me.cmdVersion2SetGPIO4High.Location = New System.Drawing.Point(12, 157)
+        Me.cmdVersion2SetGPIO4High.Name = "cmdVersion2SetGPIO4High"
+        Me.cmdVersion2SetGPIO4High.Size = New System.Drawing.Size(116, 31)
+        Me.cmdVersion2SetGPIO4High.TabIndex = 21
+        Me.cmdVersion2SetGPIO4High.Text = "Set GPIO 4:  HIgh"
+        Me.cmdVersion2SetGPIO4High.UseVisualStyleBackColor = True
         '
         'txtVersion2GPIO2
         '

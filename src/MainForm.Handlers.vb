@@ -68,7 +68,7 @@ Partial Public Class MainForm
     Dim m_evSetGPIOVersion1Reply As New EventHandler(AddressOf SetGPIOVersion1Reply)
     Dim m_evSetGPIOVersion2Reply As New EventHandler(AddressOf SetGPIOVersion2Reply)
 
-    Dim m_evSetAntennaMultiplexVersion3Reply As New EventHandler(AddressOf SetAntennaMultipleVersion3Reply)
+    Dim m_evSetAntennaMultiplexVersion3Reply As New EventHandler(AddressOf SetAntennaMultiplexVersion3Reply)
 
     Dim m_evGetEASVersion3Reply As New EventHandler(AddressOf GetEASVersion3Reply)
     Dim m_evSetEASVersion3Reply As New EventHandler(AddressOf SetEASVersion3Reply)

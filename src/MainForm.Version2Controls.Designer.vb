@@ -56,8 +56,8 @@ Partial Class MainForm
     Friend WithEvents txtVersion2GPIO1 As System.Windows.Forms.TextBox
     Friend WithEvents Label31 As System.Windows.Forms.Label
     Friend WithEvents Label29 As System.Windows.Forms.Label
-    Friend WithEvents cmdVersion2SetGPIO3Low As System.Windows.Forms.Button
-    Friend WithEvents cmdVersion2SetGPIO3High As System.Windows.Forms.Button
+    Friend WithEvents cmdVersion2SetGPIO4Low As System.Windows.Forms.Button
+    Friend WithEvents cmdVersion2SetGPIO4High As System.Windows.Forms.Button
     Friend WithEvents tmrContinuous As System.Windows.Forms.Timer
     Friend WithEvents cmbBaudrate As System.Windows.Forms.ComboBox
     Friend WithEvents Label32 As System.Windows.Forms.Label

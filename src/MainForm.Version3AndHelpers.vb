@@ -189,7 +189,7 @@ Partial Public Class MainForm
         ReaderModule.GetGPIOVersion2()
     End Sub
 
-    Private Sub cmdVersion2SetGPIO3High_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdVersion2SetGPIO3High.Click
+    Private Sub cmdVersion2SetGPIO4High_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdVersion2SetGPIO4High.Click
         If m_fReaderConnected = False Then
             MsgBox("Please connect to the reader first.", MsgBoxStyle.Critical, "Error")
             Exit Sub
@@ -198,7 +198,7 @@ Partial Public Class MainForm
         ReaderModule.SetGPIO4Version2(True)
     End Sub
 
-    Private Sub cmdVersion2SetGPIO3Low_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdVersion2SetGPIO3Low.Click
+    Private Sub cmdVersion2SetGPIO4Low_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdVersion2SetGPIO4Low.Click
         If m_fReaderConnected = False Then
             MsgBox("Please connect to the reader first.", MsgBoxStyle.Critical, "Error")
             Exit Sub
@@ -250,7 +250,7 @@ Partial Public Class MainForm
     End Sub
 
     'called from within the reader class
-    Public Sub SetAntennaMultipleVersion3Reply(ByVal s As Object, ByVal e As System.EventArgs)
+    Public Sub SetAntennaMultiplexVersion3Reply(ByVal s As Object, ByVal e As System.EventArgs)
         MsgBox("Done !", MsgBoxStyle.Information, "Set Antenna Multiplexing")
     End Sub
 

@@ -40,10 +40,10 @@ Partial Public Class MainForm
     Private m_streamBluetooth As System.Net.Sockets.NetworkStream
 
     ''' <summary>
-    ''' m_fEndLoop2 and m_threadIncomingBluetooth are separate from m_fEndLoop and
+    ''' m_fEndBluetoothLoop and m_threadIncomingBluetooth are separate from m_fEndLoop and
     ''' m_threadSocket. Setting one flag has no effect on the other field's thread.
     ''' </summary>
-    Private m_fEndLoop2 As Boolean
+    Private m_fEndBluetoothLoop As Boolean
     Private m_threadIncomingBluetooth As System.Threading.Thread
 
     ''' <summary>

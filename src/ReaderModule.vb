@@ -724,7 +724,7 @@ Public Class ReaderModule
     ' CreateVersion3SetAntennaMultiplexMsg
     Public Shared Function CreateVersion3SetAntennaMultiplexMsg(ByVal fAnt1 As Boolean, ByVal fAnt2 As Boolean, ByVal fAnt3 As Boolean, ByVal fAnt4 As Boolean) As Byte()
         Dim byPortValue As Byte = 0
-        Dim abnCurState(5) As Byte
+        Dim aby(5) As Byte
 
         If fAnt1 Then
             byPortValue = CByte(byPortValue Or &H1)
@@ -742,18 +742,18 @@ Public Class ReaderModule
             byPortValue = CByte(byPortValue Or &H8)
         End If
 
-        abnCurState(0) = CByte(abnCurState.Length - 1)
-        abnCurState(1) = &HFF
-        abnCurState(2) = &H3F
-        abnCurState(3) = byPortValue
+        aby(0) = CByte(aby.Length - 1)
+        aby(1) = &HFF
+        aby(2) = &H3F
+        aby(3) = byPortValue
 
-        CRC16(abnCurState, abnCurState.Length - 2, abnCurState(abnCurState.Length - 2), abnCurState(abnCurState.Length - 1))
-        Return abnCurState
+        CRC16(aby, aby.Length - 2, aby(aby.Length - 2), aby(aby.Length - 1))
+        Return aby
     End Function
 
     Public Shared Function CreateVersion3SetAntennaMultiplex8Msg(ByVal fAnt1 As Boolean, ByVal fAnt2 As Boolean, ByVal fAnt3 As Boolean, ByVal fAnt4 As Boolean, ByVal fAnt5 As Boolean, ByVal fAnt6 As Boolean, ByVal fAnt7 As Boolean, ByVal fAnt8 As Boolean) As Byte()
         Dim byPortValue As Byte = 0
-        Dim abnCurState(7) As Byte
+        Dim aby(7) As Byte
 
         If fAnt1 Then
             byPortValue = CByte(byPortValue Or &H1)
@@ -787,16 +787,16 @@ Public Class ReaderModule
             byPortValue = CByte(byPortValue Or &H80)
         End If
 
-        abnCurState(0) = CByte(abnCurState.Length - 1)
-        abnCurState(1) = &HFF
-        abnCurState(2) = &H3F
-        abnCurState(3) = 1 ' size in bytes for 1 byte -- so that the size is in the byte after this is easier to parse
-        abnCurState(4) = 0 ' size
-        abnCurState(5) = byPortValue
+        aby(0) = CByte(aby.Length - 1)
+        aby(1) = &HFF
+        aby(2) = &H3F
+        aby(3) = 1 ' size in bytes for 1 byte -- so that the size is in the byte after this is easier to parse
+        aby(4) = 0 ' size
+        aby(5) = byPortValue
 
-        CRC16(abnCurState, abnCurState.Length - 2, abnCurState(abnCurState.Length - 2), abnCurState(abnCurState.Length - 1))
+        CRC16(aby, aby.Length - 2, aby(aby.Length - 2), aby(aby.Length - 1))
 
-        Return abnCurState
+        Return aby
 
     End Function
 
@@ -805,29 +805,29 @@ Public Class ReaderModule
     ' CreateVersion3WriteEPCMsg
     Public Shared Function CreateVersion3WriteEPCMsg(ByVal abyPassword() As Byte, ByVal abyEPCToWrite() As Byte) As Byte()
         Dim intEPCLenInBytes As Integer = abyEPCToWrite.Length
-        Dim abnCurState(10 + intEPCLenInBytes - 1) As Byte
+        Dim aby(10 + intEPCLenInBytes - 1) As Byte
 
-        abnCurState(0) = CByte(abnCurState.Length - 1)
-        abnCurState(1) = &HFF
-        abnCurState(2) = &H4
-        abnCurState(3) = CByte(intEPCLenInBytes / 2)
+        aby(0) = CByte(aby.Length - 1)
+        aby(1) = &HFF
+        aby(2) = &H4
+        aby(3) = CByte(intEPCLenInBytes / 2)
 
         Dim i As Integer
         Dim intIndex As Integer = 3
 
         intIndex = intIndex + abyEPCToWrite.Length
-        abnCurState(intIndex) = 0
-        abnCurState(intIndex + 1) = 0
-        abnCurState(intIndex + 2) = 0
-        abnCurState(intIndex + 3) = 0
+        aby(intIndex) = 0
+        aby(intIndex + 1) = 0
+        aby(intIndex + 2) = 0
+        aby(intIndex + 3) = 0
         intIndex = 8
 
         For i = 0 To abyEPCToWrite.Length - 1
-            abnCurState(i + intIndex) = abyEPCToWrite(i)
+            aby(i + intIndex) = abyEPCToWrite(i)
         Next
 
-        CRC16(abnCurState, abnCurState.Length - 2, abnCurState(abnCurState.Length - 2), abnCurState(abnCurState.Length - 1))
-        Return abnCurState
+        CRC16(aby, aby.Length - 2, aby(aby.Length - 2), aby(aby.Length - 1))
+        Return aby
     End Function
 
     ' ======================================================================================================
@@ -835,33 +835,33 @@ Public Class ReaderModule
     Public Shared Function CreateVersion3ReadDataMsg(ByVal abyEPC() As Byte, ByVal abyPassword() As Byte, ByVal intMemoryType As Integer, ByVal intStart As Integer, ByVal intLength As Integer) As Byte()
         Dim intEPCLenInBytes As Integer = abyEPC.Length
 
-        Dim abnCurState(13 + intEPCLenInBytes - 1) As Byte
+        Dim aby(13 + intEPCLenInBytes - 1) As Byte
 
-        abnCurState(0) = CByte(abnCurState.Length - 1)
-        abnCurState(1) = &HFF
-        abnCurState(2) = 2
-        abnCurState(3) = CByte(intEPCLenInBytes / 2)
+        aby(0) = CByte(aby.Length - 1)
+        aby(1) = &HFF
+        aby(2) = 2
+        aby(3) = CByte(intEPCLenInBytes / 2)
 
         Dim intIndex As Integer = 4
         Dim i As Integer
         For i = 0 To abyEPC.Length - 1
-            abnCurState(i + intIndex) = abyEPC(i)
+            aby(i + intIndex) = abyEPC(i)
         Next
 
         intIndex += abyEPC.Length
-        abnCurState(intIndex + 0) = CByte(intMemoryType)
-        abnCurState(intIndex + 1) = CByte(intStart)
-        abnCurState(intIndex + 2) = CByte(intLength)
+        aby(intIndex + 0) = CByte(intMemoryType)
+        aby(intIndex + 1) = CByte(intStart)
+        aby(intIndex + 2) = CByte(intLength)
         intIndex += 3
 
         ' Dummy password
-        abnCurState(intIndex) = 0
-        abnCurState(intIndex + 1) = 0
-        abnCurState(intIndex + 2) = 0
-        abnCurState(intIndex + 3) = 0
+        aby(intIndex) = 0
+        aby(intIndex + 1) = 0
+        aby(intIndex + 2) = 0
+        aby(intIndex + 3) = 0
 
-        CRC16(abnCurState, abnCurState.Length - 2, abnCurState(abnCurState.Length - 2), abnCurState(abnCurState.Length - 1))
-        Return abnCurState
+        CRC16(aby, aby.Length - 2, aby(aby.Length - 2), aby(aby.Length - 1))
+        Return aby
     End Function
 
     ' ======================================================================================================
@@ -869,61 +869,61 @@ Public Class ReaderModule
     Public Shared Function CreateVersion3WriteDataMsg(ByVal abyEPC() As Byte, ByVal abyPassword() As Byte, ByVal intMemoryType As Integer, ByVal intStart As Integer, ByVal abyData() As Byte) As Byte()
         Dim intEPCLenInBytes As Integer = abyEPC.Length
         Dim intDataLenInBytes As Integer = abyData.Length
-        Dim abnCurState(13 + intEPCLenInBytes + intDataLenInBytes - 1) As Byte
+        Dim aby(13 + intEPCLenInBytes + intDataLenInBytes - 1) As Byte
 
-        abnCurState(0) = CByte(abnCurState.Length - 1)
-        abnCurState(1) = &HFF
-        abnCurState(2) = &H3
-        abnCurState(3) = CByte(abyData.Length / 2)
-        abnCurState(4) = CByte(intEPCLenInBytes / 2)
+        aby(0) = CByte(aby.Length - 1)
+        aby(1) = &HFF
+        aby(2) = &H3
+        aby(3) = CByte(abyData.Length / 2)
+        aby(4) = CByte(intEPCLenInBytes / 2)
 
         Dim intIndex As Integer = 5
         Dim i As Integer
         For i = 0 To abyEPC.Length - 1
-            abnCurState(i + intIndex) = abyEPC(i)
+            aby(i + intIndex) = abyEPC(i)
         Next
 
         intIndex += abyEPC.Length
-        abnCurState(intIndex + 0) = CByte(intMemoryType)
-        abnCurState(intIndex + 1) = CByte(intStart)
+        aby(intIndex + 0) = CByte(intMemoryType)
+        aby(intIndex + 1) = CByte(intStart)
         intIndex += 2
 
         For i = 0 To abyData.Length - 1
-            abnCurState(i + intIndex) = abyData(i)
+            aby(i + intIndex) = abyData(i)
         Next
 
         intIndex += abyData.Length
-        abnCurState(intIndex) = &H0
-        abnCurState(intIndex + 1) = &H0
-        abnCurState(intIndex + 2) = &H0
-        abnCurState(intIndex + 3) = &H0
+        aby(intIndex) = &H0
+        aby(intIndex + 1) = &H0
+        aby(intIndex + 2) = &H0
+        aby(intIndex + 3) = &H0
 
-        CRC16(abnCurState, abnCurState.Length - 2, abnCurState(abnCurState.Length - 2), abnCurState(abnCurState.Length - 1))
-        Return abnCurState
+        CRC16(aby, aby.Length - 2, aby(aby.Length - 2), aby(aby.Length - 1))
+        Return aby
     End Function
 
     ' ======================================================================================================
     ' CreateVersion3FastSwitchMsg
     Public Shared Function CreateVersion3FastSwitchMsg(ByVal byAntennaA As Byte, ByVal byStayA As Byte, ByVal byAntennaB As Byte, ByVal byStayB As Byte, ByVal byAntennaC As Byte, ByVal byStayC As Byte, ByVal byAntennaD As Byte, ByVal byStayD As Byte, ByVal byInterval As Byte, ByVal byRepeat As Byte) As Byte()
-        Dim abnCurState(14) As Byte
+        Dim aby(14) As Byte
 
-        abnCurState(0) = CByte(abnCurState.Length - 1)
-        abnCurState(1) = &HFF
-        abnCurState(2) = &H1C
+        aby(0) = CByte(aby.Length - 1)
+        aby(1) = &HFF
+        aby(2) = &H1C
 
-        abnCurState(3) = byAntennaA
-        abnCurState(4) = byStayA
-        abnCurState(5) = byAntennaB
-        abnCurState(6) = byStayB
-        abnCurState(7) = byAntennaC
-        abnCurState(8) = byStayC
-        abnCurState(9) = byAntennaD
-        abnCurState(10) = byStayD
-        abnCurState(11) = byInterval
-        abnCurState(12) = byRepeat
+        aby(3) = byAntennaA
+        aby(4) = byStayA
+        aby(5) = byAntennaB
+        aby(6) = byStayB
+        aby(7) = byAntennaC
+        aby(8) = byStayC
+        aby(9) = byAntennaD
+        aby(10) = byStayD
+        aby(11) = byInterval
+        aby(12) = byRepeat
 
-        CRC16(abnCurState, abnCurState.Length - 2, abnCurState(abnCurState.Length - 2), abnCurState(abnCurState.Length - 1))
-        Return abnCurState
+        CRC16(aby, aby.Length - 2, aby(aby.Length - 2), aby(aby.Length - 1))
+        Return aby
 
     End Function
 
@@ -1000,7 +1000,7 @@ Public Class ReaderModule
         Dim intLength As Integer
         Dim fResult As Boolean
         Dim i As Integer
-        Dim Value As Pair
+        Dim pairValue As Pair
         Dim colTags As New Collection
 
         If abyMsg.Length < 3 Then Exit Sub
@@ -1037,12 +1037,12 @@ Public Class ReaderModule
                         Else
                             For i = 1 To colTags.Count
                                 abyEPC = CType(colTags.Item(i), Byte())
-                                Value = New Pair
-                                Value.First = abyEPC
-                                Value.Second = 0
+                                pairValue = New Pair
+                                pairValue.First = abyEPC
+                                pairValue.Second = 0
 
                                 Try
-                                    m_frmHost.Invoke(s_evReadTagIDReply, New Object() {Value, EventArgs.Empty})
+                                    m_frmHost.Invoke(s_evReadTagIDReply, New Object() {pairValue, EventArgs.Empty})
                                 Catch ex As Exception
                                 End Try
                             Next

@@ -50,7 +50,7 @@ Public Class Version2Tests
         Using ui As New Session()
             ui.Connect(2, "3000AABB")
             For Each fHigh As Boolean In {True, False}
-                Session.Click(If(fHigh, ui.Form.cmdVersion2SetGPIO3High, ui.Form.cmdVersion2SetGPIO3Low))
+                Session.Click(If(fHigh, ui.Form.cmdVersion2SetGPIO4High, ui.Form.cmdVersion2SetGPIO4Low))
                 Session.Click(ui.Form.cmdVersion2ReadGPIO)
                 Assert.True(ui.WaitFor(Function() ui.Form.txtVersion2GPIO2.Text <> ""))
                 Assert.Equal("0", ui.Form.txtVersion2GPIO1.Text)
