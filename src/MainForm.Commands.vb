@@ -235,7 +235,7 @@ Partial Public Class MainForm
     ' The word count goes in the top five bits of the first header byte, and the low three bits
     ' stay zero. For example, 12 data bytes give 6 words, and 6 << 3 = 48 (&H30). From 32 words
     ' (64 bytes) on, the value passes 255 and the Byte assignment throws an overflow error.
-    ByteHeader(0) = (intNoWord << 3) + (0 << 0)
+    ByteHeader(0) = intNoWord << 3
     ByteHeader(1) = 0
     ByteHeaderAndData = New Byte((ByteData.Length + 2) - 1) {}
     ByteHeaderAndData(0) = ByteHeader(0)
@@ -458,9 +458,6 @@ Partial Public Class MainForm
     'Get the hex representation of the tag ID
     Dim strTagIDHex As String
     Dim strTagIDASCII As String
-    Dim sb As StringBuilder
-
-    sb = New StringBuilder()
 
     'display the tag ID
     If tagEPC.Length = 0 Then
@@ -536,14 +533,12 @@ Partial Public Class MainForm
 
   Public Sub ReadWordBlockVersion1Reply(ByVal s As Object, ByVal e As EventArgs)
     Dim arrData As Byte()
-    Dim strTemp As String
 
     If TypeOf s Is String Then
       MsgBox("Error: Unable to read data from tag.", MsgBoxStyle.Critical, "Error")
     Else
       arrData = s
-      strTemp = ByteArrayToHex(arrData)
-      txtVersion1ReadResult.Text = strTemp
+      txtVersion1ReadResult.Text = ByteArrayToHex(arrData)
     End If
   End Sub
 
@@ -572,9 +567,6 @@ Partial Public Class MainForm
     pr = CType(s, Pair)
     arrEPC = CType(pr.First, Byte())
     arrData = CType(pr.Second, Byte())
-
-    Dim sb As StringBuilder
-    sb = New StringBuilder()
 
     'Add appropriate listview item
     lvi = lvReadDataResult.Items.Add("")
@@ -690,7 +682,6 @@ Partial Public Class MainForm
   ''' </summary>
   Public Function ByteArrayToHex(ByVal aby() As Byte) As String
     Dim sb As System.Text.StringBuilder
-    Dim stringReturn As String
 
     sb = New System.Text.StringBuilder
     Dim byValue As Byte
@@ -699,13 +690,11 @@ Partial Public Class MainForm
       byValue = aby(intCounter)
       sb.Append(byValue.ToString("x2"))
     Next
-    stringReturn = sb.ToString
-    Return stringReturn
+    Return sb.ToString
   End Function
 
   Public Function ByteArrayToASCII(ByVal aby() As Byte) As String
     Dim sb As System.Text.StringBuilder
-    Dim stringReturn As String
 
     sb = New System.Text.StringBuilder
     Dim intFirst As Integer
@@ -732,8 +721,7 @@ Partial Public Class MainForm
         sb.Append(vbNullChar)
       End If
     Next
-    stringReturn = sb.ToString
-    Return stringReturn
+    Return sb.ToString
   End Function
 
 End Class

@@ -49,7 +49,6 @@ Partial Public Class MainForm
         SetSetAntennaMultiplexVersion3EventHandler(m_evSetAntennaMultiplexVersion3Reply)
         SetGetEASVersion3EventHandler(m_evGetEASVersion3Reply)
         SetSetEASVersion3EventHandler(m_evSetEASVersion3Reply)
-        SetSetEASVersion3EventHandler(m_evSetEASVersion3Reply)
         SetWriteEPCVersion3EventHandler(m_evWriteEPCVersion3Reply)
         SetReadDataVersion3EventHandler(m_evReadDataVersion3Reply)
         SetWriteDataVersion3EventHandler(m_evWriteDataVersion3Reply)
@@ -329,14 +328,11 @@ Partial Public Class MainForm
     Private Sub cmdIPToggleConnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdIPToggleConnect.Click
         Dim intPort As Integer
         Dim he As IPHostEntry = Dns.GetHostEntry(Dns.GetHostName)
-        Dim ipTableSendViaUDP As Boolean
-        Dim ipTableSendViaTCP As Boolean
 
         If m_fReaderConnected = False Then
-            ipTableSendViaUDP = True
             ' Select Case on a True value runs the first Case whose radio is checked. If none of
             ' the three port radios is checked, intPort stays 0 and that 0 is used and saved.
-            Select Case ipTableSendViaUDP
+            Select Case True
                 Case radioPortDefaultVersion1.Checked
                     intPort = 1969
                 Case radioPortDefaultVersion2.Checked
@@ -361,10 +357,9 @@ Partial Public Class MainForm
 
             lstTagID.Items.Clear()
 
-            ipTableSendViaTCP = True
             ' Again a Select Case on True: the first Case that evaluates to True wins. Version 1
             ' talks over UDP, and versions 2 and 3 over TCP.
-            Select Case ipTableSendViaTCP
+            Select Case True
                 Case radioReaderVersion1.Checked
                     Try
                         'Create a UDP socket for sending commands and receiving responses from reader
@@ -424,10 +419,7 @@ Partial Public Class MainForm
 
             cmdIPToggleConnect.Text = "Disconnect from Reader"
 
-            m_fReaderConnected = True
             groupReaderVersion.Enabled = False
-
-            m_intReaderVersion = GetReaderVersion()
         Else
             ' The flag is set before the sockets close, so a receive thread woken by the close can
             ' see it should stop.
@@ -597,8 +589,6 @@ Partial Public Class MainForm
 
     'This event handler acknowledges successful connection to reader via. Bluetooth
     Public Sub BluetoothDeviceConnectCallback(ByVal result As System.IAsyncResult)
-        Dim device As BluetoothDeviceInfo = CType(result.AsyncState, BluetoothDeviceInfo)
-
         'Use event handler to handle callback from this namespace so as not to go into thread-unsafe operations
         Me.Invoke(m_evBluetoothConnectedEventHandler, New Object() {result, EventArgs.Empty})
     End Sub

@@ -284,9 +284,7 @@ Partial Public Class MainForm
         If TypeOf (s) Is String Then
             MsgBox("Error: Unable to read data from tag." & vbCrLf & vbCrLf & CStr(s), MsgBoxStyle.Critical, "Error")
         Else
-            Dim data As Byte() = (CType(s, Byte()))
-            Dim strValue As String = ByteArrayToHex(data)
-            txtVersion3ReadResult.Text = strValue
+            txtVersion3ReadResult.Text = ByteArrayToHex(CType(s, Byte()))
         End If
     End Sub
 

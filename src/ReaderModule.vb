@@ -431,7 +431,7 @@ Public Class ReaderModule
         Select Case s_intReaderVersion
             Case READER_VERSION_1
                 byLength = CByte(2 + abyEPC.Length + 3 + 1 + abyPassword.Length)
-                ReDim aby(4 + abyEPC.Length + 3 + 1 + abyPassword.Length + 1 - 1 - 1)
+                ReDim aby(4 + abyEPC.Length + 3 + 1 + abyPassword.Length - 1)
                 aby(0) = &H40
                 aby(1) = byLength
                 aby(2) = &HEC
@@ -470,7 +470,7 @@ Public Class ReaderModule
         Select Case s_intReaderVersion
             Case READER_VERSION_1
                 byLength = CByte(2 + abyEPC.Length + 3 + abyData.Length + abyPassword.Length + 1)
-                ReDim aby(4 + abyEPC.Length + 3 + abyData.Length + abyPassword.Length + 1 - 1 - 1 + 1)
+                ReDim aby(4 + abyEPC.Length + 3 + abyData.Length + abyPassword.Length + 1 - 1)
                 aby(0) = &H40
                 aby(1) = byLength
                 aby(2) = &HEB
@@ -602,7 +602,7 @@ Public Class ReaderModule
                 aby(0) = &H40
                 aby(1) = CByte(aby.Length - 2)
                 aby(2) = &H4
-                aby(3) = CByte(byPower)
+                aby(3) = byPower
                 aby(4) = CalculateChecksum(aby, 0, aby.Length - 1)
 
             Case READER_VERSION_2
@@ -611,7 +611,7 @@ Public Class ReaderModule
                 aby(1) = CByte(aby.Length - 2)
                 aby(2) = &HFF
                 aby(3) = &H76
-                aby(4) = CByte(byPower)
+                aby(4) = byPower
                 aby(5) = CalculateChecksum(aby, 0, aby.Length - 1)
                 
             Case READER_VERSION_3
@@ -619,7 +619,7 @@ Public Class ReaderModule
                 aby(0) = CByte(aby.Length - 1)
                 aby(1) = &HFF
                 aby(2) = &H2F
-                aby(3) = CByte(byPower)
+                aby(3) = byPower
                 CRC16(aby, aby.Length - 2, aby(aby.Length - 2), aby(aby.Length - 1))
         End Select
 
@@ -1031,7 +1031,7 @@ Public Class ReaderModule
                     If Not (m_frmHost Is Nothing) And Not (s_evReadTagIDReply Is Nothing) Then
                         If colTags.Count = 0 Then
                             Try
-                                m_frmHost.Invoke(s_evReadTagIDReply, New Object() {New String("0"), EventArgs.Empty})
+                                m_frmHost.Invoke(s_evReadTagIDReply, New Object() {"0", EventArgs.Empty})
                             Catch ex As Exception
                             End Try
                         Else
@@ -1050,7 +1050,7 @@ Public Class ReaderModule
                     End If
                 Else
                     Try
-                        m_frmHost.Invoke(s_evReadTagIDReply, New Object() {New String("0"), EventArgs.Empty})
+                        m_frmHost.Invoke(s_evReadTagIDReply, New Object() {"0", EventArgs.Empty})
                     Catch ex As Exception
 
                     End Try
@@ -1076,7 +1076,7 @@ Public Class ReaderModule
                     End Try
                 Else
                     Try
-                        m_frmHost.Invoke(s_evReadWordBlockVersion1Reply, New Object() {New String(""), EventArgs.Empty})
+                        m_frmHost.Invoke(s_evReadWordBlockVersion1Reply, New Object() {"", EventArgs.Empty})
                     Catch ex As Exception
                     End Try
                 End If
@@ -1302,10 +1302,6 @@ Public Class ReaderModule
         Dim byParamSize As Byte
         Static abyEPC() As Byte
         Dim byRSSI As Byte
-        Dim sb As New StringBuilder
-        Static s_strError As Object = ""
-        Dim i As Integer
-        Dim intLen As Integer
         Static pairValue As Pair
         Static tripletError As Triplet
         Static s_intDataLen As Integer
@@ -1326,10 +1322,6 @@ Public Class ReaderModule
             Select Case byResultCode
                 Case ERROR_VER3_MORE_DATA_WAITING ' Tag data from inventory
                     If intMsgLength <= 7 OrElse 7 + abyMsg(6) >= intMsgLength Then Exit Sub
-                    intLen = abyMsg(6)
-                    For i = 7 To 7 + intLen - 1 ' read EPC and PC
-                        sb.Append(abyMsg(i).ToString("x02"))
-                    Next
                     s_intInventoryTagCount += 1
                     ParseVersion3TagIDReply(abyMsg, abyEPC, byRSSI)
                     pairValue = New Pair
@@ -1537,13 +1529,13 @@ Public Class ReaderModule
         Dim u16Crc As UShort = &HFFFF
 
         For i = 0 To intLen - 1
-            u16Crc = CType(u16Crc Xor aby(i), UShort)
+            u16Crc = u16Crc Xor aby(i)
             For j = 0 To 7
                 If (u16Crc And &H1) Then
-                    u16Crc = CType(u16Crc >> 1, UShort)
+                    u16Crc = u16Crc >> 1
                     u16Crc = CType(u16Crc Xor &H8408, UShort)
                 Else
-                    u16Crc = CType(u16Crc >> 1, UShort)
+                    u16Crc = u16Crc >> 1
                 End If
             Next
         Next
