@@ -4,7 +4,7 @@ Imports System.Threading
 Imports System.Threading.Tasks
 
 ''' <summary>
-''' J3 to J7 and J25: connecting by COM port, TCP/IP and Bluetooth, switching tabs, closing.
+''' Connecting by COM port, TCP/IP and Bluetooth, switching tabs, closing.
 ''' </summary>
 Public Class ConnectionTests
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' J8 and J9: reading tag IDs once and continuously.
+''' Reading tag IDs once and continuously.
 ''' </summary>
 Public Class ReadTagTests
 

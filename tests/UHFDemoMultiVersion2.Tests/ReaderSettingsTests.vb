@@ -1,5 +1,5 @@
 ''' <summary>
-''' J10 and J11: the antenna and the output power.
+''' The antenna and the output power.
 ''' </summary>
 Public Class ReaderSettingsTests
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' J1 and J2: the window opens with the saved settings, and the version radios.
+''' The window opens with the saved settings, and the version radios.
 ''' </summary>
 Public Class StartTests
 

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports System.Web.UI
 
 ''' <summary>
-''' J24: the tag list helpers and the key filters.
+''' The tag list helpers and the key filters.
 ''' </summary>
 Public Class TagListTests
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' J12 to J14: the Version 1 tab.
+''' The Version 1 tab.
 ''' </summary>
 Public Class Version1Tests
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' J15 to J18: the Version 2 tab and its relay group.
+''' The Version 2 tab and its relay group.
 ''' </summary>
 Public Class Version2Tests
 

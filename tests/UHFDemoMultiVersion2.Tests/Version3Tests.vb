@@ -1,5 +1,5 @@
 ''' <summary>
-''' J19 to J23: the Version 3 tab.
+''' The Version 3 tab.
 ''' </summary>
 Public Class Version3Tests
 
